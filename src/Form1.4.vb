@@ -36,7 +36,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub RadioButton1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked Then
             strFTPPath = "epo-server.example/MTK7d.EPO"
             strTempPath = My.Computer.FileSystem.SpecialDirectories.Temp + "\MTK7d.EPO"
@@ -47,7 +47,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub RadioButton2_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton2.CheckedChanged
         ' Both radio handlers read RadioButton1 alone, so whichever one fires, the server path and
         ' temp file follow RadioButton1's state. The temp file keeps the server's file name.
         If RadioButton1.Checked Then
@@ -59,7 +59,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub GetACKTimer_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub GetACKTimer_Tick(sender As System.Object, e As System.EventArgs) Handles GetACKTimer.Tick
         '-----------------------------MTK EPO Information
         Dim Fw_ver As String = ""
         Dim pos1 As Integer
@@ -194,7 +194,7 @@ Partial Public Class Form1
                     VersFound2 = InStr(pos1, strdata, "_") + 1
                     If InStr(VersFound2, strdata, "_") > 0 Then
                         VersFound = InStr(VersFound2, strdata, "_")
-                        strVers = strdata.Substring(VersFound2 - 1, VersFound - VersFound2 - 1)
+                        strVers = strdata.Substring(VersFound2 - 1, VersFound - VersFound2)
                         Me.Text = "GPS Viewer " + info.ToString + " - FW: " + strVers
                         GetACKTimer.Enabled = False
 
@@ -204,7 +204,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnLOXQuery_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLOXQuery_Click(sender As System.Object, e As System.EventArgs) Handles btnLOXQuery.Click
         If SerialPort1.IsOpen = True Then
             PowerSavingMode = -1
             ' Clearing strdata before sending keeps text from earlier replies from being matched
@@ -215,7 +215,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnLOXErase_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLOXErase_Click(sender As System.Object, e As System.EventArgs) Handles btnLOXErase.Click
 
         If SerialPort1.IsOpen = True Then
             If MsgBox("Are you sure to Erase?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "GPS Viewer") = MsgBoxResult.Yes Then
@@ -226,7 +226,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnLOXStatus_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLOXStatus_Click(sender As System.Object, e As System.EventArgs) Handles btnLOXStatus.Click
         If SerialPort1.IsOpen = True Then
             PowerSavingMode = -1
             strdata = ""
@@ -247,20 +247,20 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnLOXSave_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLOXSave_Click(sender As System.Object, e As System.EventArgs) Handles btnLOXSave.Click
         If SerialPort1.IsOpen = True Then
             Form2.Show()
         End If
 
     End Sub
 
-    Private Sub btnLOXParse_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLOXParse_Click(sender As System.Object, e As System.EventArgs) Handles btnLOXParse.Click
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Form2.Locus_Parser_Start(OpenFileDialog1.FileName)
         End If
     End Sub
 
-    Private Sub btnLOXShowLog_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLOXShowLog_Click(sender As System.Object, e As System.EventArgs) Handles btnLOXShowLog.Click
 
         Dim ds As New DataSet
         Dim dt As New DataTable
@@ -452,7 +452,7 @@ Partial Public Class Form1
 
     '---------------------------------------------------- GPSPower Saving Mode
 
-    Private Sub btnStandby_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnStandby_Click(sender As System.Object, e As System.EventArgs) Handles btnStandby.Click
         If SerialPort1.IsOpen = True Then
             ' PowerSavingMode records the last requested mode: 1 standby, 2 periodic, 3
             ' AlwaysLocate, and -1 for the logger commands. The EPH periodic command leaves it
@@ -464,7 +464,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnPeriodicSet_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnPeriodicSet_Click(sender As System.Object, e As System.EventArgs) Handles btnPeriodicSet.Click
 
         If SerialPort1.IsOpen = True Then
             PowerSavingMode = 2
@@ -474,7 +474,7 @@ Partial Public Class Form1
             CmdPeriodicMode_Set = "PMTK225,1," & num1.Value.ToString & "," & num2.Value.ToString & "," & num3.Value.ToString & "," & num4.Value.ToString
             ' CheckSum gets the body without "$", since the checksum covers only the text between
             ' "$" and "*".
-            CmdPeriodicMode_Set = "$" + CmdPeriodicMode_Set + "*" + CheckSum(CmdPeriodicMode_Set)
+            CmdPeriodicMode_Set = "$" + CmdPeriodicMode_Set + "*" + Form2.CheckSum(CmdPeriodicMode_Set)
 
             lbCmd2.Text = "Periodic Mode Cmd: " + CmdPeriodicMode_Set
             SerialPort1.WriteLine(CmdPeriodicMode_Set + vbNewLine)
@@ -482,13 +482,13 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnPeriodicEPH_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnPeriodicEPH_Click(sender As System.Object, e As System.EventArgs) Handles btnPeriodicEPH.Click
         If SerialPort1.IsOpen = True Then
 
             Dim CmdEPHPeriodicMode_Set As String = ""
 
             CmdEPHPeriodicMode_Set = "PMTK223,1," & num5.Value.ToString & "," & num6.Value.ToString & "," & num7.Value.ToString & "," & num8.Value.ToString
-            CmdEPHPeriodicMode_Set = "$" + CmdEPHPeriodicMode_Set + "*" + CheckSum(CmdEPHPeriodicMode_Set)
+            CmdEPHPeriodicMode_Set = "$" + CmdEPHPeriodicMode_Set + "*" + Form2.CheckSum(CmdEPHPeriodicMode_Set)
 
             lbCmd2.Text = "Periodic EPH Receiver Cmd: " + CmdEPHPeriodicMode_Set
             SerialPort1.WriteLine(CmdEPHPeriodicMode_Set + vbNewLine)
@@ -496,7 +496,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnALSet_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnALSet_Click(sender As System.Object, e As System.EventArgs) Handles btnALSet.Click
 
         If SerialPort1.IsOpen = True Then
             ' The mode is set to 3 even when neither radio button is checked and nothing is sent.
@@ -513,7 +513,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnCold_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnCold_Click(sender As System.Object, e As System.EventArgs) Handles btnCold.Click
         If SerialPort1.IsOpen = True Then
             strdata = ""
             SerialPort1.WriteLine(CmdColdStart + vbNewLine)
@@ -524,7 +524,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnWarm_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnWarm_Click(sender As System.Object, e As System.EventArgs) Handles btnWarm.Click
         If SerialPort1.IsOpen = True Then
             strdata = ""
             SerialPort1.WriteLine(CmdWarmStart + vbNewLine)
@@ -533,7 +533,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnHot_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnHot_Click(sender As System.Object, e As System.EventArgs) Handles btnHot.Click
         If SerialPort1.IsOpen = True Then
             strdata = ""
             SerialPort1.WriteLine(CmdHotStart + vbNewLine)
@@ -543,7 +543,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnFR_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnFR_Click(sender As System.Object, e As System.EventArgs) Handles btnFR.Click
         If SerialPort1.IsOpen = True Then
             strdata = ""
             SerialPort1.WriteLine(CmdFactoryReset + vbNewLine)
@@ -553,7 +553,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnAIC_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnAIC_Click(sender As System.Object, e As System.EventArgs) Handles btnAIC.Click
 
         If SerialPort1.IsOpen = True Then
             strdata = ""
@@ -573,7 +573,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnEASY_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnEASY_Click(sender As System.Object, e As System.EventArgs) Handles btnEASY.Click
         If SerialPort1.IsOpen = True Then
             strdata = ""
             If RadioButton7.Checked = True Then
@@ -588,7 +588,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnEASYQuery_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnEASYQuery_Click(sender As System.Object, e As System.EventArgs) Handles btnEASYQuery.Click
         If SerialPort1.IsOpen = True Then
             strdata = ""
             ' The four status labels are greyed before each query.
@@ -601,7 +601,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub btnLog_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLog_Click(sender As System.Object, e As System.EventArgs) Handles btnLog.Click
         If SerialPort1.IsOpen = True Then
             ' Starting and stopping both need the port open; with it closed a click does nothing,
             ' even while logging. A cancelled save dialog leaves logging off.
@@ -639,7 +639,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub CheckTimer_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub CheckTimer_Tick(sender As System.Object, e As System.EventArgs) Handles CheckTimer.Tick
         If SerialPort1.IsOpen = True Then
             ' If a fix has been seen by this tick, the timer keeps running. Only without a fix are
             ' the SNR display, radar and DisSec reset and the timer stopped.

@@ -15,6 +15,1234 @@ Partial Public Class Form1
     'Windows Form 設計工具所需的
     Private components As System.ComponentModel.IContainer
 
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim Series1 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series
+        Me.TabControl1 = New System.Windows.Forms.TabControl
+        Me.TabPage1 = New System.Windows.Forms.TabPage
+        Me.TabPage2 = New System.Windows.Forms.TabPage
+        Me.TabPage3 = New System.Windows.Forms.TabPage
+        Me.TabPage4 = New System.Windows.Forms.TabPage
+        Me.TabPage5 = New System.Windows.Forms.TabPage
+        Me.TabPage6 = New System.Windows.Forms.TabPage
+        Me.TabPage7 = New System.Windows.Forms.TabPage
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.lbcomport = New System.Windows.Forms.Label
+        Me.CbBComPort = New System.Windows.Forms.ComboBox
+        Me.lbbrate = New System.Windows.Forms.Label
+        Me.CbBBaudrate = New System.Windows.Forms.ComboBox
+        Me.btnConnect = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.lbTime = New System.Windows.Forms.Label
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.lbLat = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.lbLon = New System.Windows.Forms.Label
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.lbAlt = New System.Windows.Forms.Label
+        Me.Label16 = New System.Windows.Forms.Label
+        Me.lbFixtype = New System.Windows.Forms.Label
+        Me.Label45 = New System.Windows.Forms.Label
+        Me.lbPD = New System.Windows.Forms.Label
+        Me.Label46 = New System.Windows.Forms.Label
+        Me.lbHD = New System.Windows.Forms.Label
+        Me.Label47 = New System.Windows.Forms.Label
+        Me.lbVD = New System.Windows.Forms.Label
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox
+        Me.Chart1 = New System.Windows.Forms.DataVisualization.Charting.Chart
+        Me.RichTextBox1 = New System.Windows.Forms.RichTextBox
+        Me.btnLog = New System.Windows.Forms.Button
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.lblExpDate = New System.Windows.Forms.Label
+        Me.PBar1 = New ProgBar.ProgBarPlus
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox
+        Me.btnStandby = New System.Windows.Forms.Button
+        Me.lbCmd1 = New System.Windows.Forms.Label
+        Me.GroupBox6 = New System.Windows.Forms.GroupBox
+        Me.Label28 = New System.Windows.Forms.Label
+        Me.num1 = New System.Windows.Forms.NumericUpDown
+        Me.Label30 = New System.Windows.Forms.Label
+        Me.num2 = New System.Windows.Forms.NumericUpDown
+        Me.Label31 = New System.Windows.Forms.Label
+        Me.num3 = New System.Windows.Forms.NumericUpDown
+        Me.Label32 = New System.Windows.Forms.Label
+        Me.num4 = New System.Windows.Forms.NumericUpDown
+        Me.btnPeriodicSet = New System.Windows.Forms.Button
+        Me.Label33 = New System.Windows.Forms.Label
+        Me.num5 = New System.Windows.Forms.NumericUpDown
+        Me.Label34 = New System.Windows.Forms.Label
+        Me.num6 = New System.Windows.Forms.NumericUpDown
+        Me.Label37 = New System.Windows.Forms.Label
+        Me.num7 = New System.Windows.Forms.NumericUpDown
+        Me.Label38 = New System.Windows.Forms.Label
+        Me.num8 = New System.Windows.Forms.NumericUpDown
+        Me.btnPeriodicEPH = New System.Windows.Forms.Button
+        Me.lbCmd2 = New System.Windows.Forms.Label
+        Me.GroupBox7 = New System.Windows.Forms.GroupBox
+        Me.RadioButton3 = New System.Windows.Forms.RadioButton
+        Me.RadioButton4 = New System.Windows.Forms.RadioButton
+        Me.btnALSet = New System.Windows.Forms.Button
+        Me.lbCmd3 = New System.Windows.Forms.Label
+        Me.btnHot = New System.Windows.Forms.Button
+        Me.btnWarm = New System.Windows.Forms.Button
+        Me.btnCold = New System.Windows.Forms.Button
+        Me.btnFR = New System.Windows.Forms.Button
+        Me.lbSec = New System.Windows.Forms.Label
+        Me.GroupBox8 = New System.Windows.Forms.GroupBox
+        Me.RadioButton5 = New System.Windows.Forms.RadioButton
+        Me.RadioButton6 = New System.Windows.Forms.RadioButton
+        Me.btnAIC = New System.Windows.Forms.Button
+        Me.lbCmd4 = New System.Windows.Forms.Label
+        Me.GroupBox9 = New System.Windows.Forms.GroupBox
+        Me.RadioButton7 = New System.Windows.Forms.RadioButton
+        Me.RadioButton8 = New System.Windows.Forms.RadioButton
+        Me.btnEASY = New System.Windows.Forms.Button
+        Me.btnEASYQuery = New System.Windows.Forms.Button
+        Me.Label39 = New System.Windows.Forms.Label
+        Me.lbJ1 = New System.Windows.Forms.Label
+        Me.lbJ2 = New System.Windows.Forms.Label
+        Me.lbJ3 = New System.Windows.Forms.Label
+        Me.lbJ4 = New System.Windows.Forms.Label
+        Me.lbCmd6 = New System.Windows.Forms.Label
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.Label20 = New System.Windows.Forms.Label
+        Me.lbSerial = New System.Windows.Forms.Label
+        Me.Label22 = New System.Windows.Forms.Label
+        Me.lbType = New System.Windows.Forms.Label
+        Me.Label23 = New System.Windows.Forms.Label
+        Me.lbInterval = New System.Windows.Forms.Label
+        Me.Label24 = New System.Windows.Forms.Label
+        Me.lbStatus = New System.Windows.Forms.Label
+        Me.Label25 = New System.Windows.Forms.Label
+        Me.lbNumber = New System.Windows.Forms.Label
+        Me.Label26 = New System.Windows.Forms.Label
+        Me.cbAL = New System.Windows.Forms.CheckBox
+        Me.cbFix = New System.Windows.Forms.CheckBox
+        Me.cbNormal = New System.Windows.Forms.CheckBox
+        Me.cbInterval = New System.Windows.Forms.CheckBox
+        Me.cbDistance = New System.Windows.Forms.CheckBox
+        Me.cbSpeed = New System.Windows.Forms.CheckBox
+        Me.Label27 = New System.Windows.Forms.Label
+        Me.cbUTC = New System.Windows.Forms.CheckBox
+        Me.cbValid = New System.Windows.Forms.CheckBox
+        Me.cbLAT = New System.Windows.Forms.CheckBox
+        Me.cbLON = New System.Windows.Forms.CheckBox
+        Me.cbHGT = New System.Windows.Forms.CheckBox
+        Me.cbSPD = New System.Windows.Forms.CheckBox
+        Me.cbTRK = New System.Windows.Forms.CheckBox
+        Me.cbHDOP = New System.Windows.Forms.CheckBox
+        Me.cbNSAT = New System.Windows.Forms.CheckBox
+        Me.btnLOXQuery = New System.Windows.Forms.Button
+        Me.btnLOXStatus = New System.Windows.Forms.Button
+        Me.btnLOXErase = New System.Windows.Forms.Button
+        Me.btnLOXSave = New System.Windows.Forms.Button
+        Me.btnLOXParse = New System.Windows.Forms.Button
+        Me.btnLOXShowLog = New System.Windows.Forms.Button
+        Me.lbCmd5 = New System.Windows.Forms.Label
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.GetACKTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.CheckTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.NMATimer = New System.Windows.Forms.Timer(Me.components)
+        Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
+        Me.OpenFileDialog2 = New System.Windows.Forms.OpenFileDialog
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog
+        Me.TabControl1.SuspendLayout()
+        Me.TabPage1.SuspendLayout()
+        Me.TabPage2.SuspendLayout()
+        Me.TabPage3.SuspendLayout()
+        Me.TabPage4.SuspendLayout()
+        Me.TabPage5.SuspendLayout()
+        Me.TabPage6.SuspendLayout()
+        Me.TabPage7.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        Me.GroupBox5.SuspendLayout()
+        Me.GroupBox6.SuspendLayout()
+        Me.GroupBox7.SuspendLayout()
+        Me.GroupBox8.SuspendLayout()
+        Me.GroupBox9.SuspendLayout()
+        Me.GroupBox4.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Controls.Add(Me.TabPage2)
+        Me.TabControl1.Controls.Add(Me.TabPage3)
+        Me.TabControl1.Controls.Add(Me.TabPage4)
+        Me.TabControl1.Controls.Add(Me.TabPage5)
+        Me.TabControl1.Controls.Add(Me.TabPage6)
+        Me.TabControl1.Controls.Add(Me.TabPage7)
+        Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TabControl1.Name = "TabControl1"
+        '
+        'TabPage1
+        '
+        Me.TabPage1.Controls.Add(Me.GroupBox1)
+        Me.TabPage1.Controls.Add(Me.Label15)
+        Me.TabPage1.Controls.Add(Me.lbTime)
+        Me.TabPage1.Controls.Add(Me.Label10)
+        Me.TabPage1.Controls.Add(Me.lbLat)
+        Me.TabPage1.Controls.Add(Me.Label11)
+        Me.TabPage1.Controls.Add(Me.lbLon)
+        Me.TabPage1.Controls.Add(Me.Label12)
+        Me.TabPage1.Controls.Add(Me.lbAlt)
+        Me.TabPage1.Controls.Add(Me.Label16)
+        Me.TabPage1.Controls.Add(Me.lbFixtype)
+        Me.TabPage1.Controls.Add(Me.Label45)
+        Me.TabPage1.Controls.Add(Me.lbPD)
+        Me.TabPage1.Controls.Add(Me.Label46)
+        Me.TabPage1.Controls.Add(Me.lbHD)
+        Me.TabPage1.Controls.Add(Me.Label47)
+        Me.TabPage1.Controls.Add(Me.lbVD)
+        Me.TabPage1.Controls.Add(Me.PictureBox1)
+        Me.TabPage1.Controls.Add(Me.Chart1)
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage1.Text = "GPS Status"
+        '
+        'TabPage2
+        '
+        Me.TabPage2.Controls.Add(Me.RichTextBox1)
+        Me.TabPage2.Controls.Add(Me.btnLog)
+        Me.TabPage2.Name = "TabPage2"
+        Me.TabPage2.Text = "NMEA"
+        '
+        'TabPage3
+        '
+        Me.TabPage3.Controls.Add(Me.GroupBox3)
+        Me.TabPage3.Name = "TabPage3"
+        Me.TabPage3.Text = "EPO"
+        '
+        'TabPage4
+        '
+        Me.TabPage4.Controls.Add(Me.GroupBox5)
+        Me.TabPage4.Controls.Add(Me.GroupBox6)
+        Me.TabPage4.Controls.Add(Me.GroupBox7)
+        Me.TabPage4.Name = "TabPage4"
+        Me.TabPage4.Text = "Power Saving"
+        '
+        'TabPage5
+        '
+        Me.TabPage5.Controls.Add(Me.btnHot)
+        Me.TabPage5.Controls.Add(Me.btnWarm)
+        Me.TabPage5.Controls.Add(Me.btnCold)
+        Me.TabPage5.Controls.Add(Me.btnFR)
+        Me.TabPage5.Controls.Add(Me.lbSec)
+        Me.TabPage5.Name = "TabPage5"
+        Me.TabPage5.Text = "Restart"
+        '
+        'TabPage6
+        '
+        Me.TabPage6.Controls.Add(Me.GroupBox8)
+        Me.TabPage6.Controls.Add(Me.GroupBox9)
+        Me.TabPage6.Name = "TabPage6"
+        Me.TabPage6.Text = "AIC / EASY"
+        '
+        'TabPage7
+        '
+        Me.TabPage7.Controls.Add(Me.GroupBox4)
+        Me.TabPage7.Name = "TabPage7"
+        Me.TabPage7.Text = "LOCUS"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.lbcomport)
+        Me.GroupBox1.Controls.Add(Me.CbBComPort)
+        Me.GroupBox1.Controls.Add(Me.lbbrate)
+        Me.GroupBox1.Controls.Add(Me.CbBBaudrate)
+        Me.GroupBox1.Controls.Add(Me.btnConnect)
+        Me.GroupBox1.Controls.Add(Me.btnCancel)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 8)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(260, 115)
+        Me.GroupBox1.Text = "COM Port"
+        '
+        'lbcomport
+        '
+        Me.lbcomport.AutoSize = True
+        Me.lbcomport.Location = New System.Drawing.Point(12, 26)
+        Me.lbcomport.Name = "lbcomport"
+        Me.lbcomport.Text = "Port:"
+        '
+        'CbBComPort
+        '
+        Me.CbBComPort.Location = New System.Drawing.Point(80, 22)
+        Me.CbBComPort.Name = "CbBComPort"
+        Me.CbBComPort.Size = New System.Drawing.Size(165, 21)
+        '
+        'lbbrate
+        '
+        Me.lbbrate.AutoSize = True
+        Me.lbbrate.Location = New System.Drawing.Point(12, 54)
+        Me.lbbrate.Name = "lbbrate"
+        Me.lbbrate.Text = "Baud rate:"
+        '
+        'CbBBaudrate
+        '
+        Me.CbBBaudrate.Location = New System.Drawing.Point(80, 50)
+        Me.CbBBaudrate.Name = "CbBBaudrate"
+        Me.CbBBaudrate.Size = New System.Drawing.Size(165, 21)
+        '
+        'btnConnect
+        '
+        Me.btnConnect.Location = New System.Drawing.Point(12, 80)
+        Me.btnConnect.Name = "btnConnect"
+        Me.btnConnect.Size = New System.Drawing.Size(110, 27)
+        Me.btnConnect.Text = "Connect"
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(135, 80)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(110, 27)
+        Me.btnCancel.Text = "Disconnect"
+        '
+        'Label15
+        '
+        Me.Label15.AutoSize = True
+        Me.Label15.Location = New System.Drawing.Point(16, 135)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Text = "Local time:"
+        '
+        'lbTime
+        '
+        Me.lbTime.AutoSize = True
+        Me.lbTime.Location = New System.Drawing.Point(110, 135)
+        Me.lbTime.Name = "lbTime"
+        Me.lbTime.Text = "-"
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(16, 161)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Text = "Latitude:"
+        '
+        'lbLat
+        '
+        Me.lbLat.AutoSize = True
+        Me.lbLat.Location = New System.Drawing.Point(110, 161)
+        Me.lbLat.Name = "lbLat"
+        Me.lbLat.Text = "-"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(16, 187)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Text = "Longitude:"
+        '
+        'lbLon
+        '
+        Me.lbLon.AutoSize = True
+        Me.lbLon.Location = New System.Drawing.Point(110, 187)
+        Me.lbLon.Name = "lbLon"
+        Me.lbLon.Text = "-"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Location = New System.Drawing.Point(16, 213)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Text = "Altitude:"
+        '
+        'lbAlt
+        '
+        Me.lbAlt.AutoSize = True
+        Me.lbAlt.Location = New System.Drawing.Point(110, 213)
+        Me.lbAlt.Name = "lbAlt"
+        Me.lbAlt.Text = "-"
+        '
+        'Label16
+        '
+        Me.Label16.AutoSize = True
+        Me.Label16.Location = New System.Drawing.Point(16, 239)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Text = "Fix:"
+        '
+        'lbFixtype
+        '
+        Me.lbFixtype.AutoSize = True
+        Me.lbFixtype.Location = New System.Drawing.Point(110, 239)
+        Me.lbFixtype.Name = "lbFixtype"
+        Me.lbFixtype.Text = "-"
+        '
+        'Label45
+        '
+        Me.Label45.AutoSize = True
+        Me.Label45.Location = New System.Drawing.Point(16, 265)
+        Me.Label45.Name = "Label45"
+        Me.Label45.Text = "PDOP:"
+        '
+        'lbPD
+        '
+        Me.lbPD.AutoSize = True
+        Me.lbPD.Location = New System.Drawing.Point(110, 265)
+        Me.lbPD.Name = "lbPD"
+        Me.lbPD.Text = "-"
+        '
+        'Label46
+        '
+        Me.Label46.AutoSize = True
+        Me.Label46.Location = New System.Drawing.Point(16, 291)
+        Me.Label46.Name = "Label46"
+        Me.Label46.Text = "HDOP:"
+        '
+        'lbHD
+        '
+        Me.lbHD.AutoSize = True
+        Me.lbHD.Location = New System.Drawing.Point(110, 291)
+        Me.lbHD.Name = "lbHD"
+        Me.lbHD.Text = "-"
+        '
+        'Label47
+        '
+        Me.Label47.AutoSize = True
+        Me.Label47.Location = New System.Drawing.Point(16, 317)
+        Me.Label47.Name = "Label47"
+        Me.Label47.Text = "VDOP:"
+        '
+        'lbVD
+        '
+        Me.lbVD.AutoSize = True
+        Me.lbVD.Location = New System.Drawing.Point(110, 317)
+        Me.lbVD.Name = "lbVD"
+        Me.lbVD.Text = "-"
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.Location = New System.Drawing.Point(300, 8)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(330, 330)
+        '
+        'Chart1
+        '
+        Me.Chart1.Series.Add(Series1)
+        Me.Chart1.BackColor = System.Drawing.Color.White
+        Me.Chart1.Location = New System.Drawing.Point(8, 345)
+        Me.Chart1.Name = "Chart1"
+        Me.Chart1.Size = New System.Drawing.Size(770, 200)
+        '
+        'RichTextBox1
+        '
+        Me.RichTextBox1.Location = New System.Drawing.Point(8, 8)
+        Me.RichTextBox1.Name = "RichTextBox1"
+        Me.RichTextBox1.Size = New System.Drawing.Size(770, 500)
+        '
+        'btnLog
+        '
+        Me.btnLog.Location = New System.Drawing.Point(8, 520)
+        Me.btnLog.Name = "btnLog"
+        Me.btnLog.Size = New System.Drawing.Size(110, 27)
+        Me.btnLog.Text = "Log NMEA"
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.RadioButton1)
+        Me.GroupBox3.Controls.Add(Me.RadioButton2)
+        Me.GroupBox3.Controls.Add(Me.Label6)
+        Me.GroupBox3.Controls.Add(Me.lblExpDate)
+        Me.GroupBox3.Controls.Add(Me.PBar1)
+        Me.GroupBox3.Location = New System.Drawing.Point(8, 8)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(400, 140)
+        Me.GroupBox3.Text = "EPO"
+        '
+        'RadioButton1
+        '
+        Me.RadioButton1.Checked = True
+        Me.RadioButton1.Location = New System.Drawing.Point(12, 24)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Size = New System.Drawing.Size(100, 22)
+        Me.RadioButton1.Text = "7 days"
+        '
+        'RadioButton2
+        '
+        Me.RadioButton2.Location = New System.Drawing.Point(12, 48)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Size = New System.Drawing.Size(100, 22)
+        Me.RadioButton2.Text = "14 days"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Location = New System.Drawing.Point(12, 80)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Text = "EPO valid until:"
+        '
+        'lblExpDate
+        '
+        Me.lblExpDate.AutoSize = True
+        Me.lblExpDate.Visible = False
+        Me.lblExpDate.Location = New System.Drawing.Point(120, 80)
+        Me.lblExpDate.Name = "lblExpDate"
+        '
+        'PBar1
+        '
+        Me.PBar1.Location = New System.Drawing.Point(12, 105)
+        Me.PBar1.Name = "PBar1"
+        Me.PBar1.Size = New System.Drawing.Size(375, 24)
+        '
+        'GroupBox5
+        '
+        Me.GroupBox5.Controls.Add(Me.btnStandby)
+        Me.GroupBox5.Controls.Add(Me.lbCmd1)
+        Me.GroupBox5.Location = New System.Drawing.Point(8, 8)
+        Me.GroupBox5.Name = "GroupBox5"
+        Me.GroupBox5.Size = New System.Drawing.Size(560, 80)
+        Me.GroupBox5.Text = "Standby"
+        '
+        'btnStandby
+        '
+        Me.btnStandby.Location = New System.Drawing.Point(12, 22)
+        Me.btnStandby.Name = "btnStandby"
+        Me.btnStandby.Size = New System.Drawing.Size(110, 27)
+        Me.btnStandby.Text = "Standby"
+        '
+        'lbCmd1
+        '
+        Me.lbCmd1.AutoSize = True
+        Me.lbCmd1.Location = New System.Drawing.Point(12, 55)
+        Me.lbCmd1.Name = "lbCmd1"
+        '
+        'GroupBox6
+        '
+        Me.GroupBox6.Controls.Add(Me.Label28)
+        Me.GroupBox6.Controls.Add(Me.num1)
+        Me.GroupBox6.Controls.Add(Me.Label30)
+        Me.GroupBox6.Controls.Add(Me.num2)
+        Me.GroupBox6.Controls.Add(Me.Label31)
+        Me.GroupBox6.Controls.Add(Me.num3)
+        Me.GroupBox6.Controls.Add(Me.Label32)
+        Me.GroupBox6.Controls.Add(Me.num4)
+        Me.GroupBox6.Controls.Add(Me.btnPeriodicSet)
+        Me.GroupBox6.Controls.Add(Me.Label33)
+        Me.GroupBox6.Controls.Add(Me.num5)
+        Me.GroupBox6.Controls.Add(Me.Label34)
+        Me.GroupBox6.Controls.Add(Me.num6)
+        Me.GroupBox6.Controls.Add(Me.Label37)
+        Me.GroupBox6.Controls.Add(Me.num7)
+        Me.GroupBox6.Controls.Add(Me.Label38)
+        Me.GroupBox6.Controls.Add(Me.num8)
+        Me.GroupBox6.Controls.Add(Me.btnPeriodicEPH)
+        Me.GroupBox6.Controls.Add(Me.lbCmd2)
+        Me.GroupBox6.Location = New System.Drawing.Point(8, 95)
+        Me.GroupBox6.Name = "GroupBox6"
+        Me.GroupBox6.Size = New System.Drawing.Size(560, 170)
+        Me.GroupBox6.Text = "Periodic"
+        '
+        'Label28
+        '
+        Me.Label28.AutoSize = True
+        Me.Label28.Location = New System.Drawing.Point(12, 24)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Text = "Run (ms)"
+        '
+        'num1
+        '
+        Me.num1.Location = New System.Drawing.Point(12, 42)
+        Me.num1.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num1.Name = "num1"
+        Me.num1.Size = New System.Drawing.Size(100, 21)
+        Me.num1.Value = New Decimal(New Integer() {1000, 0, 0, 0})
+        '
+        'Label30
+        '
+        Me.Label30.AutoSize = True
+        Me.Label30.Location = New System.Drawing.Point(125, 24)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Text = "Sleep (ms)"
+        '
+        'num2
+        '
+        Me.num2.Location = New System.Drawing.Point(125, 42)
+        Me.num2.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num2.Name = "num2"
+        Me.num2.Size = New System.Drawing.Size(100, 21)
+        Me.num2.Value = New Decimal(New Integer() {9000, 0, 0, 0})
+        '
+        'Label31
+        '
+        Me.Label31.AutoSize = True
+        Me.Label31.Location = New System.Drawing.Point(238, 24)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Text = "2nd run (ms)"
+        '
+        'num3
+        '
+        Me.num3.Location = New System.Drawing.Point(238, 42)
+        Me.num3.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num3.Name = "num3"
+        Me.num3.Size = New System.Drawing.Size(100, 21)
+        '
+        'Label32
+        '
+        Me.Label32.AutoSize = True
+        Me.Label32.Location = New System.Drawing.Point(351, 24)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Text = "2nd sleep (ms)"
+        '
+        'num4
+        '
+        Me.num4.Location = New System.Drawing.Point(351, 42)
+        Me.num4.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num4.Name = "num4"
+        Me.num4.Size = New System.Drawing.Size(100, 21)
+        '
+        'btnPeriodicSet
+        '
+        Me.btnPeriodicSet.Location = New System.Drawing.Point(464, 40)
+        Me.btnPeriodicSet.Name = "btnPeriodicSet"
+        Me.btnPeriodicSet.Size = New System.Drawing.Size(85, 27)
+        Me.btnPeriodicSet.Text = "Set Periodic"
+        '
+        'Label33
+        '
+        Me.Label33.AutoSize = True
+        Me.Label33.Location = New System.Drawing.Point(12, 80)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Text = "SV"
+        '
+        'num5
+        '
+        Me.num5.Location = New System.Drawing.Point(12, 98)
+        Me.num5.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num5.Name = "num5"
+        Me.num5.Size = New System.Drawing.Size(100, 21)
+        Me.num5.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        '
+        'Label34
+        '
+        Me.Label34.AutoSize = True
+        Me.Label34.Location = New System.Drawing.Point(125, 80)
+        Me.Label34.Name = "Label34"
+        Me.Label34.Text = "SNR"
+        '
+        'num6
+        '
+        Me.num6.Location = New System.Drawing.Point(125, 98)
+        Me.num6.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num6.Name = "num6"
+        Me.num6.Size = New System.Drawing.Size(100, 21)
+        Me.num6.Value = New Decimal(New Integer() {30, 0, 0, 0})
+        '
+        'Label37
+        '
+        Me.Label37.AutoSize = True
+        Me.Label37.Location = New System.Drawing.Point(238, 80)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Text = "Ext. threshold (ms)"
+        '
+        'num7
+        '
+        Me.num7.Location = New System.Drawing.Point(238, 98)
+        Me.num7.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num7.Name = "num7"
+        Me.num7.Size = New System.Drawing.Size(100, 21)
+        Me.num7.Value = New Decimal(New Integer() {180000, 0, 0, 0})
+        '
+        'Label38
+        '
+        Me.Label38.AutoSize = True
+        Me.Label38.Location = New System.Drawing.Point(351, 80)
+        Me.Label38.Name = "Label38"
+        Me.Label38.Text = "Ext. gap (ms)"
+        '
+        'num8
+        '
+        Me.num8.Location = New System.Drawing.Point(351, 98)
+        Me.num8.Maximum = New Decimal(New Integer() {518400000, 0, 0, 0})
+        Me.num8.Name = "num8"
+        Me.num8.Size = New System.Drawing.Size(100, 21)
+        Me.num8.Value = New Decimal(New Integer() {60000, 0, 0, 0})
+        '
+        'btnPeriodicEPH
+        '
+        Me.btnPeriodicEPH.Location = New System.Drawing.Point(464, 96)
+        Me.btnPeriodicEPH.Name = "btnPeriodicEPH"
+        Me.btnPeriodicEPH.Size = New System.Drawing.Size(85, 27)
+        Me.btnPeriodicEPH.Text = "Set EPH"
+        '
+        'lbCmd2
+        '
+        Me.lbCmd2.AutoSize = True
+        Me.lbCmd2.Location = New System.Drawing.Point(12, 140)
+        Me.lbCmd2.Name = "lbCmd2"
+        '
+        'GroupBox7
+        '
+        Me.GroupBox7.Controls.Add(Me.RadioButton3)
+        Me.GroupBox7.Controls.Add(Me.RadioButton4)
+        Me.GroupBox7.Controls.Add(Me.btnALSet)
+        Me.GroupBox7.Controls.Add(Me.lbCmd3)
+        Me.GroupBox7.Location = New System.Drawing.Point(8, 272)
+        Me.GroupBox7.Name = "GroupBox7"
+        Me.GroupBox7.Size = New System.Drawing.Size(560, 85)
+        Me.GroupBox7.Text = "AlwaysLocate"
+        '
+        'RadioButton3
+        '
+        Me.RadioButton3.Location = New System.Drawing.Point(12, 22)
+        Me.RadioButton3.Name = "RadioButton3"
+        Me.RadioButton3.Size = New System.Drawing.Size(60, 22)
+        Me.RadioButton3.Text = "On"
+        '
+        'RadioButton4
+        '
+        Me.RadioButton4.Location = New System.Drawing.Point(80, 22)
+        Me.RadioButton4.Name = "RadioButton4"
+        Me.RadioButton4.Size = New System.Drawing.Size(60, 22)
+        Me.RadioButton4.Text = "Off"
+        '
+        'btnALSet
+        '
+        Me.btnALSet.Location = New System.Drawing.Point(150, 20)
+        Me.btnALSet.Name = "btnALSet"
+        Me.btnALSet.Size = New System.Drawing.Size(85, 27)
+        Me.btnALSet.Text = "Set"
+        '
+        'lbCmd3
+        '
+        Me.lbCmd3.AutoSize = True
+        Me.lbCmd3.Location = New System.Drawing.Point(12, 55)
+        Me.lbCmd3.Name = "lbCmd3"
+        '
+        'btnHot
+        '
+        Me.btnHot.Location = New System.Drawing.Point(8, 8)
+        Me.btnHot.Name = "btnHot"
+        Me.btnHot.Size = New System.Drawing.Size(110, 27)
+        Me.btnHot.Text = "Hot Start"
+        '
+        'btnWarm
+        '
+        Me.btnWarm.Location = New System.Drawing.Point(125, 8)
+        Me.btnWarm.Name = "btnWarm"
+        Me.btnWarm.Size = New System.Drawing.Size(110, 27)
+        Me.btnWarm.Text = "Warm Start"
+        '
+        'btnCold
+        '
+        Me.btnCold.Location = New System.Drawing.Point(242, 8)
+        Me.btnCold.Name = "btnCold"
+        Me.btnCold.Size = New System.Drawing.Size(110, 27)
+        Me.btnCold.Text = "Cold Start"
+        '
+        'btnFR
+        '
+        Me.btnFR.Location = New System.Drawing.Point(359, 8)
+        Me.btnFR.Name = "btnFR"
+        Me.btnFR.Size = New System.Drawing.Size(110, 27)
+        Me.btnFR.Text = "Full Cold Start"
+        '
+        'lbSec
+        '
+        Me.lbSec.AutoSize = True
+        Me.lbSec.Location = New System.Drawing.Point(8, 45)
+        Me.lbSec.Name = "lbSec"
+        '
+        'GroupBox8
+        '
+        Me.GroupBox8.Controls.Add(Me.RadioButton5)
+        Me.GroupBox8.Controls.Add(Me.RadioButton6)
+        Me.GroupBox8.Controls.Add(Me.btnAIC)
+        Me.GroupBox8.Controls.Add(Me.lbCmd4)
+        Me.GroupBox8.Location = New System.Drawing.Point(8, 8)
+        Me.GroupBox8.Name = "GroupBox8"
+        Me.GroupBox8.Size = New System.Drawing.Size(560, 85)
+        Me.GroupBox8.Text = "AIC"
+        '
+        'RadioButton5
+        '
+        Me.RadioButton5.Location = New System.Drawing.Point(12, 22)
+        Me.RadioButton5.Name = "RadioButton5"
+        Me.RadioButton5.Size = New System.Drawing.Size(80, 22)
+        Me.RadioButton5.Text = "Enable"
+        '
+        'RadioButton6
+        '
+        Me.RadioButton6.Location = New System.Drawing.Point(100, 22)
+        Me.RadioButton6.Name = "RadioButton6"
+        Me.RadioButton6.Size = New System.Drawing.Size(80, 22)
+        Me.RadioButton6.Text = "Disable"
+        '
+        'btnAIC
+        '
+        Me.btnAIC.Location = New System.Drawing.Point(200, 20)
+        Me.btnAIC.Name = "btnAIC"
+        Me.btnAIC.Size = New System.Drawing.Size(85, 27)
+        Me.btnAIC.Text = "Set"
+        '
+        'lbCmd4
+        '
+        Me.lbCmd4.AutoSize = True
+        Me.lbCmd4.Location = New System.Drawing.Point(12, 58)
+        Me.lbCmd4.Name = "lbCmd4"
+        '
+        'GroupBox9
+        '
+        Me.GroupBox9.Controls.Add(Me.RadioButton7)
+        Me.GroupBox9.Controls.Add(Me.RadioButton8)
+        Me.GroupBox9.Controls.Add(Me.btnEASY)
+        Me.GroupBox9.Controls.Add(Me.btnEASYQuery)
+        Me.GroupBox9.Controls.Add(Me.Label39)
+        Me.GroupBox9.Controls.Add(Me.lbJ1)
+        Me.GroupBox9.Controls.Add(Me.lbJ2)
+        Me.GroupBox9.Controls.Add(Me.lbJ3)
+        Me.GroupBox9.Controls.Add(Me.lbJ4)
+        Me.GroupBox9.Controls.Add(Me.lbCmd6)
+        Me.GroupBox9.Location = New System.Drawing.Point(8, 100)
+        Me.GroupBox9.Name = "GroupBox9"
+        Me.GroupBox9.Size = New System.Drawing.Size(560, 120)
+        Me.GroupBox9.Text = "EASY"
+        '
+        'RadioButton7
+        '
+        Me.RadioButton7.Location = New System.Drawing.Point(12, 22)
+        Me.RadioButton7.Name = "RadioButton7"
+        Me.RadioButton7.Size = New System.Drawing.Size(80, 22)
+        Me.RadioButton7.Text = "Enable"
+        '
+        'RadioButton8
+        '
+        Me.RadioButton8.Location = New System.Drawing.Point(100, 22)
+        Me.RadioButton8.Name = "RadioButton8"
+        Me.RadioButton8.Size = New System.Drawing.Size(80, 22)
+        Me.RadioButton8.Text = "Disable"
+        '
+        'btnEASY
+        '
+        Me.btnEASY.Location = New System.Drawing.Point(200, 20)
+        Me.btnEASY.Name = "btnEASY"
+        Me.btnEASY.Size = New System.Drawing.Size(85, 27)
+        Me.btnEASY.Text = "Set"
+        '
+        'btnEASYQuery
+        '
+        Me.btnEASYQuery.Location = New System.Drawing.Point(295, 20)
+        Me.btnEASYQuery.Name = "btnEASYQuery"
+        Me.btnEASYQuery.Size = New System.Drawing.Size(85, 27)
+        Me.btnEASYQuery.Text = "Query"
+        '
+        'Label39
+        '
+        Me.Label39.AutoSize = True
+        Me.Label39.Location = New System.Drawing.Point(12, 60)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Text = "Status:"
+        '
+        'lbJ1
+        '
+        Me.lbJ1.AutoSize = True
+        Me.lbJ1.Enabled = False
+        Me.lbJ1.Location = New System.Drawing.Point(80, 60)
+        Me.lbJ1.Name = "lbJ1"
+        Me.lbJ1.Text = "EASY"
+        '
+        'lbJ2
+        '
+        Me.lbJ2.AutoSize = True
+        Me.lbJ2.Enabled = False
+        Me.lbJ2.Location = New System.Drawing.Point(140, 60)
+        Me.lbJ2.Name = "lbJ2"
+        Me.lbJ2.Text = "Day 1"
+        '
+        'lbJ3
+        '
+        Me.lbJ3.AutoSize = True
+        Me.lbJ3.Enabled = False
+        Me.lbJ3.Location = New System.Drawing.Point(200, 60)
+        Me.lbJ3.Name = "lbJ3"
+        Me.lbJ3.Text = "Day 2"
+        '
+        'lbJ4
+        '
+        Me.lbJ4.AutoSize = True
+        Me.lbJ4.Enabled = False
+        Me.lbJ4.Location = New System.Drawing.Point(260, 60)
+        Me.lbJ4.Name = "lbJ4"
+        Me.lbJ4.Text = "Day 3"
+        '
+        'lbCmd6
+        '
+        Me.lbCmd6.AutoSize = True
+        Me.lbCmd6.Location = New System.Drawing.Point(12, 90)
+        Me.lbCmd6.Name = "lbCmd6"
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.Controls.Add(Me.Label20)
+        Me.GroupBox4.Controls.Add(Me.lbSerial)
+        Me.GroupBox4.Controls.Add(Me.Label22)
+        Me.GroupBox4.Controls.Add(Me.lbType)
+        Me.GroupBox4.Controls.Add(Me.Label23)
+        Me.GroupBox4.Controls.Add(Me.lbInterval)
+        Me.GroupBox4.Controls.Add(Me.Label24)
+        Me.GroupBox4.Controls.Add(Me.lbStatus)
+        Me.GroupBox4.Controls.Add(Me.Label25)
+        Me.GroupBox4.Controls.Add(Me.lbNumber)
+        Me.GroupBox4.Controls.Add(Me.Label26)
+        Me.GroupBox4.Controls.Add(Me.cbAL)
+        Me.GroupBox4.Controls.Add(Me.cbFix)
+        Me.GroupBox4.Controls.Add(Me.cbNormal)
+        Me.GroupBox4.Controls.Add(Me.cbInterval)
+        Me.GroupBox4.Controls.Add(Me.cbDistance)
+        Me.GroupBox4.Controls.Add(Me.cbSpeed)
+        Me.GroupBox4.Controls.Add(Me.Label27)
+        Me.GroupBox4.Controls.Add(Me.cbUTC)
+        Me.GroupBox4.Controls.Add(Me.cbValid)
+        Me.GroupBox4.Controls.Add(Me.cbLAT)
+        Me.GroupBox4.Controls.Add(Me.cbLON)
+        Me.GroupBox4.Controls.Add(Me.cbHGT)
+        Me.GroupBox4.Controls.Add(Me.cbSPD)
+        Me.GroupBox4.Controls.Add(Me.cbTRK)
+        Me.GroupBox4.Controls.Add(Me.cbHDOP)
+        Me.GroupBox4.Controls.Add(Me.cbNSAT)
+        Me.GroupBox4.Controls.Add(Me.btnLOXQuery)
+        Me.GroupBox4.Controls.Add(Me.btnLOXStatus)
+        Me.GroupBox4.Controls.Add(Me.btnLOXErase)
+        Me.GroupBox4.Controls.Add(Me.btnLOXSave)
+        Me.GroupBox4.Controls.Add(Me.btnLOXParse)
+        Me.GroupBox4.Controls.Add(Me.btnLOXShowLog)
+        Me.GroupBox4.Controls.Add(Me.lbCmd5)
+        Me.GroupBox4.Location = New System.Drawing.Point(8, 8)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(770, 250)
+        Me.GroupBox4.Text = "LOCUS logger"
+        '
+        'Label20
+        '
+        Me.Label20.AutoSize = True
+        Me.Label20.Location = New System.Drawing.Point(12, 24)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Text = "Serial:"
+        '
+        'lbSerial
+        '
+        Me.lbSerial.AutoSize = True
+        Me.lbSerial.Location = New System.Drawing.Point(100, 24)
+        Me.lbSerial.Name = "lbSerial"
+        Me.lbSerial.Text = "-"
+        '
+        'Label22
+        '
+        Me.Label22.AutoSize = True
+        Me.Label22.Location = New System.Drawing.Point(12, 48)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Text = "Type:"
+        '
+        'lbType
+        '
+        Me.lbType.AutoSize = True
+        Me.lbType.Location = New System.Drawing.Point(100, 48)
+        Me.lbType.Name = "lbType"
+        Me.lbType.Text = "-"
+        '
+        'Label23
+        '
+        Me.Label23.AutoSize = True
+        Me.Label23.Location = New System.Drawing.Point(12, 72)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Text = "Interval:"
+        '
+        'lbInterval
+        '
+        Me.lbInterval.AutoSize = True
+        Me.lbInterval.Location = New System.Drawing.Point(100, 72)
+        Me.lbInterval.Name = "lbInterval"
+        Me.lbInterval.Text = "-"
+        '
+        'Label24
+        '
+        Me.Label24.AutoSize = True
+        Me.Label24.Location = New System.Drawing.Point(12, 96)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Text = "Status:"
+        '
+        'lbStatus
+        '
+        Me.lbStatus.AutoSize = True
+        Me.lbStatus.Location = New System.Drawing.Point(100, 96)
+        Me.lbStatus.Name = "lbStatus"
+        Me.lbStatus.Text = "-"
+        '
+        'Label25
+        '
+        Me.Label25.AutoSize = True
+        Me.Label25.Location = New System.Drawing.Point(12, 120)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Text = "Records:"
+        '
+        'lbNumber
+        '
+        Me.lbNumber.AutoSize = True
+        Me.lbNumber.Location = New System.Drawing.Point(100, 120)
+        Me.lbNumber.Name = "lbNumber"
+        Me.lbNumber.Text = "-"
+        '
+        'Label26
+        '
+        Me.Label26.AutoSize = True
+        Me.Label26.Location = New System.Drawing.Point(260, 24)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Text = "Mode:"
+        '
+        'cbAL
+        '
+        Me.cbAL.Location = New System.Drawing.Point(330, 22)
+        Me.cbAL.Name = "cbAL"
+        Me.cbAL.Size = New System.Drawing.Size(110, 20)
+        Me.cbAL.Text = "AlwaysLocate"
+        '
+        'cbFix
+        '
+        Me.cbFix.Location = New System.Drawing.Point(330, 44)
+        Me.cbFix.Name = "cbFix"
+        Me.cbFix.Size = New System.Drawing.Size(110, 20)
+        Me.cbFix.Text = "Fix only"
+        '
+        'cbNormal
+        '
+        Me.cbNormal.Location = New System.Drawing.Point(330, 66)
+        Me.cbNormal.Name = "cbNormal"
+        Me.cbNormal.Size = New System.Drawing.Size(110, 20)
+        Me.cbNormal.Text = "Normal"
+        '
+        'cbInterval
+        '
+        Me.cbInterval.Location = New System.Drawing.Point(330, 88)
+        Me.cbInterval.Name = "cbInterval"
+        Me.cbInterval.Size = New System.Drawing.Size(110, 20)
+        Me.cbInterval.Text = "Interval"
+        '
+        'cbDistance
+        '
+        Me.cbDistance.Location = New System.Drawing.Point(330, 110)
+        Me.cbDistance.Name = "cbDistance"
+        Me.cbDistance.Size = New System.Drawing.Size(110, 20)
+        Me.cbDistance.Text = "Distance"
+        '
+        'cbSpeed
+        '
+        Me.cbSpeed.Location = New System.Drawing.Point(330, 132)
+        Me.cbSpeed.Name = "cbSpeed"
+        Me.cbSpeed.Size = New System.Drawing.Size(110, 20)
+        Me.cbSpeed.Text = "Speed"
+        '
+        'Label27
+        '
+        Me.Label27.AutoSize = True
+        Me.Label27.Location = New System.Drawing.Point(460, 24)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Text = "Content:"
+        '
+        'cbUTC
+        '
+        Me.cbUTC.Location = New System.Drawing.Point(530, 22)
+        Me.cbUTC.Name = "cbUTC"
+        Me.cbUTC.Size = New System.Drawing.Size(100, 20)
+        Me.cbUTC.Text = "UTC"
+        '
+        'cbValid
+        '
+        Me.cbValid.Location = New System.Drawing.Point(530, 44)
+        Me.cbValid.Name = "cbValid"
+        Me.cbValid.Size = New System.Drawing.Size(100, 20)
+        Me.cbValid.Text = "Valid"
+        '
+        'cbLAT
+        '
+        Me.cbLAT.Location = New System.Drawing.Point(530, 66)
+        Me.cbLAT.Name = "cbLAT"
+        Me.cbLAT.Size = New System.Drawing.Size(100, 20)
+        Me.cbLAT.Text = "Latitude"
+        '
+        'cbLON
+        '
+        Me.cbLON.Location = New System.Drawing.Point(530, 88)
+        Me.cbLON.Name = "cbLON"
+        Me.cbLON.Size = New System.Drawing.Size(100, 20)
+        Me.cbLON.Text = "Longitude"
+        '
+        'cbHGT
+        '
+        Me.cbHGT.Location = New System.Drawing.Point(530, 110)
+        Me.cbHGT.Name = "cbHGT"
+        Me.cbHGT.Size = New System.Drawing.Size(100, 20)
+        Me.cbHGT.Text = "Height"
+        '
+        'cbSPD
+        '
+        Me.cbSPD.Location = New System.Drawing.Point(530, 132)
+        Me.cbSPD.Name = "cbSPD"
+        Me.cbSPD.Size = New System.Drawing.Size(100, 20)
+        Me.cbSPD.Text = "Speed"
+        '
+        'cbTRK
+        '
+        Me.cbTRK.Location = New System.Drawing.Point(640, 22)
+        Me.cbTRK.Name = "cbTRK"
+        Me.cbTRK.Size = New System.Drawing.Size(100, 20)
+        Me.cbTRK.Text = "Track"
+        '
+        'cbHDOP
+        '
+        Me.cbHDOP.Location = New System.Drawing.Point(640, 44)
+        Me.cbHDOP.Name = "cbHDOP"
+        Me.cbHDOP.Size = New System.Drawing.Size(100, 20)
+        Me.cbHDOP.Text = "HDOP"
+        '
+        'cbNSAT
+        '
+        Me.cbNSAT.Location = New System.Drawing.Point(640, 66)
+        Me.cbNSAT.Name = "cbNSAT"
+        Me.cbNSAT.Size = New System.Drawing.Size(100, 20)
+        Me.cbNSAT.Text = "Satellites"
+        '
+        'btnLOXQuery
+        '
+        Me.btnLOXQuery.Location = New System.Drawing.Point(12, 175)
+        Me.btnLOXQuery.Name = "btnLOXQuery"
+        Me.btnLOXQuery.Size = New System.Drawing.Size(105, 27)
+        Me.btnLOXQuery.Text = "Query"
+        '
+        'btnLOXStatus
+        '
+        Me.btnLOXStatus.Enabled = False
+        Me.btnLOXStatus.Location = New System.Drawing.Point(125, 175)
+        Me.btnLOXStatus.Name = "btnLOXStatus"
+        Me.btnLOXStatus.Size = New System.Drawing.Size(105, 27)
+        Me.btnLOXStatus.Text = "Start Log"
+        '
+        'btnLOXErase
+        '
+        Me.btnLOXErase.Location = New System.Drawing.Point(238, 175)
+        Me.btnLOXErase.Name = "btnLOXErase"
+        Me.btnLOXErase.Size = New System.Drawing.Size(105, 27)
+        Me.btnLOXErase.Text = "Erase"
+        '
+        'btnLOXSave
+        '
+        Me.btnLOXSave.Location = New System.Drawing.Point(351, 175)
+        Me.btnLOXSave.Name = "btnLOXSave"
+        Me.btnLOXSave.Size = New System.Drawing.Size(105, 27)
+        Me.btnLOXSave.Text = "Download"
+        '
+        'btnLOXParse
+        '
+        Me.btnLOXParse.Location = New System.Drawing.Point(464, 175)
+        Me.btnLOXParse.Name = "btnLOXParse"
+        Me.btnLOXParse.Size = New System.Drawing.Size(105, 27)
+        Me.btnLOXParse.Text = "Parse"
+        '
+        'btnLOXShowLog
+        '
+        Me.btnLOXShowLog.Location = New System.Drawing.Point(577, 175)
+        Me.btnLOXShowLog.Name = "btnLOXShowLog"
+        Me.btnLOXShowLog.Size = New System.Drawing.Size(105, 27)
+        Me.btnLOXShowLog.Text = "Show Log"
+        '
+        'lbCmd5
+        '
+        Me.lbCmd5.AutoSize = True
+        Me.lbCmd5.Location = New System.Drawing.Point(12, 215)
+        Me.lbCmd5.Name = "lbCmd5"
+        '
+        'Timer1
+        '
+        Me.Timer1.Interval = 100
+        '
+        'Timer2
+        '
+        Me.Timer2.Interval = 200
+        '
+        'GetACKTimer
+        '
+        Me.GetACKTimer.Interval = 1000
+        '
+        'CheckTimer
+        '
+        Me.CheckTimer.Interval = 3000
+        '
+        'NMATimer
+        '
+        Me.NMATimer.Interval = 1000
+        '
+        'OpenFileDialog1
+        '
+        Me.OpenFileDialog1.Filter = "(*.bin)|*.bin"
+        '
+        'OpenFileDialog2
+        '
+        Me.OpenFileDialog2.Filter = "(*.xml)|*.xml"
+        '
+        'SaveFileDialog1
+        '
+        Me.SaveFileDialog1.FileName = "NMEA"
+        Me.SaveFileDialog1.Filter = "(*.txt)|*.txt"
+        '
+        'Form1
+        '
+        Me.ClientSize = New System.Drawing.Size(800, 600)
+        Me.Controls.Add(Me.TabControl1)
+        Me.Name = "Form1"
+        Me.Text = "GPS Viewer"
+        Me.TabControl1.ResumeLayout(False)
+        Me.TabPage1.ResumeLayout(False)
+        Me.TabPage1.PerformLayout()
+        Me.TabPage2.ResumeLayout(False)
+        Me.TabPage2.PerformLayout()
+        Me.TabPage3.ResumeLayout(False)
+        Me.TabPage3.PerformLayout()
+        Me.TabPage4.ResumeLayout(False)
+        Me.TabPage4.PerformLayout()
+        Me.TabPage5.ResumeLayout(False)
+        Me.TabPage5.PerformLayout()
+        Me.TabPage6.ResumeLayout(False)
+        Me.TabPage6.PerformLayout()
+        Me.TabPage7.ResumeLayout(False)
+        Me.TabPage7.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox3.ResumeLayout(False)
+        Me.GroupBox3.PerformLayout()
+        Me.GroupBox5.ResumeLayout(False)
+        Me.GroupBox5.PerformLayout()
+        Me.GroupBox6.ResumeLayout(False)
+        Me.GroupBox6.PerformLayout()
+        Me.GroupBox7.ResumeLayout(False)
+        Me.GroupBox7.PerformLayout()
+        Me.GroupBox8.ResumeLayout(False)
+        Me.GroupBox8.PerformLayout()
+        Me.GroupBox9.ResumeLayout(False)
+        Me.GroupBox9.PerformLayout()
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox4.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+
     ''' <summary>
     ''' These controls are declared WithEvents so that Handles clauses can bind to them. Assigning a
     ''' new instance to one of these fields moves every Handles-bound handler from the old object to

@@ -20,19 +20,19 @@ Public Class Form2
     Const LOCUS_DATA_SIZE As Integer = &HFC0
     Const LOCUS_DATA_CHECKSUM_SIZE As Integer = &H1
     Const SECTOR_SIZE As Integer = &H1000
-    Const LOCUS_CONTENT_UTC As Integer = &H1
-    Const LOCUS_CONTENT_VALID As Integer = &H2
-    Const LOCUS_CONTENT_LAT As Integer = &H4
-    Const LOCUS_CONTENT_LON As Integer = &H8
-    Const LOCUS_CONTENT_HGT As Integer = &H10
-    Const LOCUS_CONTENT_SPD As Integer = &H20
-    Const LOCUS_CONTENT_TRK As Integer = &H40
+    Friend Const LOCUS_CONTENT_UTC As Integer = &H1
+    Friend Const LOCUS_CONTENT_VALID As Integer = &H2
+    Friend Const LOCUS_CONTENT_LAT As Integer = &H4
+    Friend Const LOCUS_CONTENT_LON As Integer = &H8
+    Friend Const LOCUS_CONTENT_HGT As Integer = &H10
+    Friend Const LOCUS_CONTENT_SPD As Integer = &H20
+    Friend Const LOCUS_CONTENT_TRK As Integer = &H40
     ''' <summary>
     ''' HDOP and NSAT are tested against the second content byte, so their values may repeat
     ''' first-byte flag values.
     ''' </summary>
-    Const LOCUS_CONTENT_HDOP As Integer = &H4
-    Const LOCUS_CONTENT_NSAT As Integer = &H10
+    Friend Const LOCUS_CONTENT_HDOP As Integer = &H4
+    Friend Const LOCUS_CONTENT_NSAT As Integer = &H10
 
 
     Private _DataImage() As Byte
@@ -558,7 +558,7 @@ Public Class Form2
             Else
                 sMonth = n
             End If
-            f = Day(tmp_Time)
+            f = Microsoft.VisualBasic.Day(tmp_Time)
             If f < 10 Then
                 sDay = 0 & f
             Else
@@ -806,8 +806,7 @@ Public Class Form2
     End Function
 
     ''' <summary>
-    ''' The XOR of every character of the sentence body, as hex. Hex adds no leading zero, so a
-    ''' result below 0x10 is one digit.
+    ''' The XOR of every character of the sentence body, as two hex digits.
     ''' </summary>
     Public Function CheckSum(ByVal command As String) As String
 
@@ -823,7 +822,7 @@ Public Class Form2
         For i = 2 To Len(command)
             buff_Data = buff_Data Xor Asc(Mid$(buff1, i, 1))
         Next i
-        cks = Hex(buff_Data)
+        cks = Microsoft.VisualBasic.Right("0" + Hex(buff_Data), 2)
         Return (cks)
 
     End Function

@@ -85,3 +85,13 @@ Public Class ClassEncodePolyline
     End Function
 
 End Class
+
+Public Class Location2
+    Public Lat As Double
+    Public Lon As Double
+End Class
+
+''' <summary>The points that ClassEncodePolyline.EncodeLatLong encodes.</summary>
+Public Class LatLon2
+    Inherits List(Of Location2)
+End Class
