@@ -442,7 +442,12 @@ Partial Public Class Form1
             Dim p1 As New Process
             ' Process.Start on an .html path opens it in the program associated with that file
             ' type.
-            Process.Start(My.Computer.FileSystem.CurrentDirectory + "\Web\DataLogger.html")
+            Try
+                Process.Start(My.Computer.FileSystem.CurrentDirectory + "\Web\DataLogger.html")
+            Catch ex As System.ComponentModel.Win32Exception
+                ' Mono's shell execute finds xdg-open but does not run it, so the page goes to it here.
+                Process.Start("xdg-open", """" + IO.Path.Combine(My.Computer.FileSystem.CurrentDirectory, "Web", "DataLogger.html") + """")
+            End Try
             p1.Close()
 
         End If
