@@ -11,6 +11,7 @@ Public Class StartTests
                            _GPS_Viewer.My.MyProject.Forms.frmCounting.Show()
                        End Sub)
             Assert.Equal(ProgressBarStyle.Marquee, Harness.Ui(Function() _GPS_Viewer.My.MyProject.Forms.frmCounting.ProgressBar1.Style))
+            Assert.Equal(FormBorderStyle.None, Harness.Ui(Function() _GPS_Viewer.My.MyProject.Forms.frmCounting.FormBorderStyle))
             Assert.Equal("READ", Harness.Ui(Function() _GPS_Viewer.My.MyProject.Forms.Form2.btnOK.Text))
             Harness.Ui(Sub()
                            _GPS_Viewer.My.MyProject.Forms.Form2.Close()
