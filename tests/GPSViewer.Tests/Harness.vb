@@ -34,17 +34,23 @@ Public Class Harness
 
     Private Shared Function StartUiThread() As Control
         Dim made As Control = Nothing
+        Dim failure As Exception = Nothing
         Dim ready As New ManualResetEvent(False)
         Dim ui As New Thread(Sub()
-                                 made = New Control()
-                                 made.CreateControl()
+                                 Try
+                                     made = New Control()
+                                     made.CreateControl()
+                                 Catch ex As Exception
+                                     failure = ex
+                                 End Try
                                  ready.Set()
-                                 Application.Run()
+                                 If failure Is Nothing Then Application.Run()
                              End Sub)
         ui.IsBackground = True
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
-        ready.WaitOne()
+        If Not ready.WaitOne(30000) Then Throw New TimeoutException("the UI thread did not start")
+        If failure IsNot Nothing Then Throw New InvalidOperationException("the UI thread did not start", failure)
         Return made
     End Function
 
