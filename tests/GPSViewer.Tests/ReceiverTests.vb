@@ -36,7 +36,7 @@ Public Class ReceiverTests
             Assert.Equal("Logging...", Harness.Ui(Function() F.btnLog.Text))
             Harness.Ui(Sub() F.btnLog.PerformClick())
             Dim logged As String = File.ReadAllText(logPath)
-            Assert.StartsWith("$GP", logged)
+            Assert.Contains("$GPGGA,", logged)
             Threading.Thread.Sleep(2500)
             Assert.Equal(logged, File.ReadAllText(logPath))
             Assert.Equal("Log NMEA", Harness.Ui(Function() F.btnLog.Text))
