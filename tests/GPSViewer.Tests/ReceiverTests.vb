@@ -32,7 +32,7 @@ Public Class ReceiverTests
             h.Connect()
             Harness.Ui(Sub() F.SaveFileDialog1.FileName = logPath)
             Harness.Answer(F.btnLog, fileDialog:=F.SaveFileDialog1)
-            Harness.WaitFor(Function() File.ReadAllText(logPath).Contains("$GLGSV"), "the log file fills")
+            Harness.WaitFor(Function() File.Exists(logPath) AndAlso File.ReadAllText(logPath).Contains("$GLGSV"), "the log file fills")
             Assert.Equal("Logging...", Harness.Ui(Function() F.btnLog.Text))
             Harness.Ui(Sub() F.btnLog.PerformClick())
             Dim logged As String = File.ReadAllText(logPath)
