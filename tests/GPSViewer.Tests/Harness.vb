@@ -32,7 +32,20 @@ Public Class Harness
         "easy 1,2" & vbLf &
         "restart 6" & vbLf
 
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XOpenDisplay(ByVal name As IntPtr) As IntPtr
+    End Function
+
     Private Shared Function StartUiThread() As Control
+        ' Windows Forms gets one try at the X display per process. Wait until the display answers,
+        ' and keep that connection open so that the server does not reset between the tests.
+        Dim tries As Integer = 0
+        While XOpenDisplay(IntPtr.Zero) = IntPtr.Zero
+            tries += 1
+            If tries = 50 Then Throw New InvalidOperationException("no X display at " & Environment.GetEnvironmentVariable("DISPLAY"))
+            Console.WriteLine("X display not answering yet")
+            Thread.Sleep(200)
+        End While
         Dim made As Control = Nothing
         Dim failure As Exception = Nothing
         Dim ready As New ManualResetEvent(False)
