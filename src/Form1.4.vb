@@ -90,12 +90,12 @@ Partial Public Class Form1
                     ' reply must therefore carry at least six comma fields for EpoTemp(5) to
                     ' exist.
                     EpoTemp = Split(sTemp, ",")
-                End If
 
-                intGPSWeek = EpoTemp(4)
-                intGPSTow = EpoTemp(5)
-                intGPSTow = intGPSTow + 21600
-                GPStoUTC(intGPSWeek, intGPSTow)
+                    intGPSWeek = EpoTemp(4)
+                    intGPSTow = EpoTemp(5)
+                    intGPSTow = intGPSTow + 21600
+                    GPStoUTC(intGPSWeek, intGPSTow)
+                End If
 
                 lblExpDate.Visible = True
                 PBar1.CylonRun = False
@@ -138,12 +138,12 @@ Partial Public Class Form1
 
                     VersFound = InStr(pos1, strdata, "[GVI] Done")
                     ' VersFound is a 1-based position used here as a 0-based end, so the slice
-                    ' stops one character before "[GVI] Done".
+                    ' takes in the "[" of "[GVI] Done". The loop below reads whole pairs only.
                     strHexStr = strdata.Substring(pos1, VersFound - pos1)
 
                     Dim intStart As Integer = 0
 
-                    For FwCount As Integer = 0 To (strHexStr.Length - 1) / 2
+                    For FwCount As Integer = 0 To Math.Min(strHexStr.Length \ 2, ArrVer.Length) - 1
 
                         ArrVer(FwCount) = strHexStr.Substring(intStart, 2)
                         intStart = intStart + 2 'Next hex value
@@ -218,7 +218,7 @@ Partial Public Class Form1
     Private Sub btnLOXErase_Click(sender As System.Object, e As System.EventArgs) Handles btnLOXErase.Click
 
         If SerialPort1.IsOpen = True Then
-            If MsgBox("Are you sure to Erase?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "GPS Viewer") = MsgBoxResult.Yes Then
+            If MsgBox("Are you sure to Erase?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "GPS Viewer") = MsgBoxResult.Yes Then
                 PowerSavingMode = -1
                 lbCmd5.Text = "EraseFlash Cmd: " + CmdLOXEraseFlash
                 SerialPort1.WriteLine(CmdLOXEraseFlash + vbNewLine)

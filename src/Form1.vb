@@ -1779,7 +1779,7 @@ Partial Public Class Form1
     ''' Sleep blocks the thread that calls it. Called on the UI thread, it stops the form from
     ''' painting and stops the Windows Forms timers on this form from ticking until it returns.
     ''' </summary>
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     Public info As String
     Dim m_date As String
