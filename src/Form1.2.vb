@@ -19,12 +19,13 @@ Partial Public Class Form1
         ' The GSA handlers show "3D DGPS" only when this value is 2.
         PFI = Val(qff(6)) 'Phase Quality Fix Indicator 2= DGPS  5=RTK float 4=RTK fix
 
-        ' Bias is divided by 60, so it is taken as minutes. Adding 24 before Mod keeps the hour at
-        ' 0 or above. For UTC 22 and bias -120: 22 + 2 + 24 = 48, and 48 Mod 24 = 0, giving "00".
-        lbTime.Text = Format((Val(Microsoft.VisualBasic.Left(qff(1), 2)) - tzi.bias / 60 + 24) Mod 24, "#00") + ":" + Mid(qff(1), 3, 2) + ":" + Mid(qff(1), 5, 2) 'Kirjutame aja
+        ' Bias is in minutes. Adding a day before Mod keeps the time at 0 or above. For UTC 22:30 and
+        ' bias -330: 1350 + 330 + 1440 = 3120, and 3120 Mod 1440 = 240, giving "04:00".
+        Dim intLocalMin As Integer = Val(Microsoft.VisualBasic.Left(qff(1), 2)) * 60 + Val(Mid(qff(1), 3, 2)) - tzi.bias
+        lbTime.Text = Format(((intLocalMin + 1440) Mod 1440) \ 60, "#00") + ":" + Format((intLocalMin + 1440) Mod 60, "00") + ":" + Mid(qff(1), 5, 2) 'Kirjutame aja
 
-        ' For the same input, 24 \ 24 = 1, so the local time has crossed midnight.
-        If (Val(Microsoft.VisualBasic.Left(qff(1), 2)) - tzi.bias / 60) \ 24 > 0 Then Date_Acc = 1 Else Date_Acc = 0
+        ' For the same input, 1680 \ 1440 = 1, so the local time has crossed midnight.
+        If intLocalMin \ 1440 > 0 Then Date_Acc = 1 Else Date_Acc = 0
         'Collection date accumulate count. UTC time not incresisng when GPS time overlap. So I add 1 to day, base on time.
 
         If Val(qff(2)) > 0 Then
@@ -87,14 +88,14 @@ Partial Public Class Form1
 
         If Act_Sat_Num > 0 Then
             ' At most 12 satellite fields exist, 3 to 14. IDs from 65 to 96 are counted as
-            ' GLONASS, and every other ID as GPS.
+            ' GLONASS, and every other ID that is not empty as GPS.
             For i As Single = 0 To Act_Sat_Num - 1
                 If i = 12 Then Exit For
                 If Val(qff(i + 3)) >= 65 And Val(qff(i + 3)) <= 96 Then
                     intGLOCount = intGLOCount + 1
                     strActGLOSat += qff(i + 3) + ","
 
-                Else
+                ElseIf qff(i + 3) <> "" Then
                     intGPSCount = intGPSCount + 1
                     strActSat += qff(i + 3) + ","
 
@@ -181,8 +182,8 @@ Partial Public Class Form1
 
         If Act_Sat_Num > 0 Then
             For i As Integer = 0 To Act_Sat_Num - 1
-                ' There is no cap at 12 here. A count larger than the number of fields raises an
-                ' index error that Resume Next skips.
+                ' At most 12 satellite fields exist, 3 to 14.
+                If i = 12 Then Exit For
                 strActGLOSat += qff(i + 3) + ","
             Next
         End If
@@ -229,16 +230,16 @@ Partial Public Class Form1
 
                     strActGLOSat = ""
                     For i = 0 To Act_Sat_Num - 1
-                        ' This keeps i + 3 below the last index, so the final field is never
-                        ' appended.
-                        If (i) < qff.Length - 4 Then strActGLOSat += qff(i + 3) + ","
+                        ' At most 12 satellite fields exist, 3 to 14, and i + 3 stays below the
+                        ' last index.
+                        If (i) < 12 And (i) < qff.Length - 4 Then strActGLOSat += qff(i + 3) + ","
                     Next
 
                 Else
 
                     strActSat = ""
                     For i = 0 To Act_Sat_Num - 1
-                        If (i) < qff.Length - 4 Then strActSat += qff(i + 3) + ","
+                        If (i) < 12 And (i) < qff.Length - 4 Then strActSat += qff(i + 3) + ","
                     Next
 
 

@@ -33,12 +33,12 @@ Partial Public Class Form1
                 ' must always equal the new point's index. Reset it whenever Series(0) is cleared.
                 Chart1.Series(0).Points.Add(Val(arrGSV(i * 4 + 3)))     'SNR
                 'Insert the text of satellite ID instead of Numerical Value:
-                If Val(arrGSV(i * 4)) > 0 And Val(arrGSV(i * 4)) < 33 Then      'It is the GPS satellites (prn no. 00 - 32)
-                    ' BeiDou PRNs 1 to 15 fall inside the GPS range, so only the "BDGSV" talker
+                If Val(arrGSV(i * 4)) > 0 And (Val(arrGSV(i * 4)) < 33 Or InStr(arrGSV(0), "BDGSV") <> 0) Then      'It is the GPS satellites (prn no. 00 - 32), or BeiDou
+                    ' BeiDou PRNs overlap the GPS and SBAS ranges, so only the "BDGSV" talker
                     ' tells them apart.
-                    If Val(arrGSV(i * 4)) > 0 And Val(arrGSV(i * 4)) <= 15 And InStr(arrGSV(0), "BDGSV") <> 0 Then
+                    If InStr(arrGSV(0), "BDGSV") <> 0 Then
                         Chart1.Series(0).Points(AllDisp_Sat_Num).AxisLabel = "B" & arrGSV(i * 4)            'Change the axis label text into satellite no.
-                        If InStr(strActBDSat, arrGSV(i * 4)) > 0 Then
+                        If InStr("," & strActBDSat, "," & arrGSV(i * 4) & ",") > 0 Then
                             ' The key is PRN + 100, so BeiDou 5 becomes 105 and does not collide
                             ' with GPS 5 on the radar. The azimuth field is passed before
                             ' elevation.
@@ -50,7 +50,7 @@ Partial Public Class Form1
                         End If
                     Else
                         Chart1.Series(0).Points(AllDisp_Sat_Num).AxisLabel = "G" & arrGSV(i * 4)            'Change the axis label text into satellite no.
-                        If InStr(strActSat, arrGSV(i * 4)) > 0 Then
+                        If InStr("," & strActSat, "," & arrGSV(i * 4) & ",") > 0 Then
                             radaritem = New Blaney.CircleRadarItem(arrGSV(i * 4), arrGSV(i * 4), 24, Val(arrGSV(i * 4 + 2)), Val(arrGSV(i * 4 + 1)), Brushes.White, Brushes.Blue) 'Add Blue Dots to represent satellites locating on radar.
                             _radar.AddItem(radaritem)
                             Chart1.Series(0).Points(AllDisp_Sat_Num).Color = Color.Blue
@@ -61,7 +61,7 @@ Partial Public Class Form1
                     Disp_Sat_Num = Disp_Sat_Num + 1         'Add satellite number
                 ElseIf Val(arrGSV(i * 4)) >= 33 And Val(arrGSV(i * 4)) <= 52 Then
                     Chart1.Series(0).Points(AllDisp_Sat_Num).AxisLabel = "S" & arrGSV(i * 4)            'Change the axis label text into satellite no.
-                    If InStr(strActSat, arrGSV(i * 4)) > 0 Then
+                    If InStr("," & strActSat, "," & arrGSV(i * 4) & ",") > 0 Then
                         radaritem = New Blaney.CircleRadarItem(arrGSV(i * 4), arrGSV(i * 4), 24, Val(arrGSV(i * 4 + 2)), Val(arrGSV(i * 4 + 1)), Brushes.White, Brushes.Blue) 'Add Blue Dots to represent satellites locating on radar.
                         _radar.AddItem(radaritem)
                         Chart1.Series(0).Points(AllDisp_Sat_Num).Color = Color.Blue
@@ -71,7 +71,7 @@ Partial Public Class Form1
                 Else        'GLONASS: based on NMEA Spec
                     If Val(arrGSV(i * 4)) >= 65 And Val(arrGSV(i * 4)) <= 96 Then
                         Chart1.Series(0).Points(AllDisp_Sat_Num).AxisLabel = "R" & arrGSV(i * 4)            'Change the axis label text into satellite no.
-                        If InStr(strActGLOSat, arrGSV(i * 4)) > 0 Then
+                        If InStr("," & strActGLOSat, "," & arrGSV(i * 4) & ",") > 0 Then
                             radaritem = New Blaney.CircleRadarItem(arrGSV(i * 4), arrGSV(i * 4), 24, Val(arrGSV(i * 4 + 2)), Val(arrGSV(i * 4 + 1)), Brushes.White, Brushes.Green) 'Add Green Dots to represent satellites locating on radar.
                             _radar.AddItem(radaritem)
                             Chart1.Series(0).Points(AllDisp_Sat_Num).Color = Color.Green
@@ -81,7 +81,7 @@ Partial Public Class Form1
                         GDisp_Sat_Num = GDisp_Sat_Num + 1
                     ElseIf Val(arrGSV(i * 4)) >= 193 And Val(arrGSV(i * 4)) <= 197 Then      'QZSS satellites (prn no. 193 - 197)
                         Chart1.Series(0).Points(AllDisp_Sat_Num).AxisLabel = "Q" & arrGSV(i * 4)            'Change the axis label text into satellite no.
-                        If InStr(strActSat, arrGSV(i * 4)) > 0 Then
+                        If InStr("," & strActSat, "," & arrGSV(i * 4) & ",") > 0 Then
                             radaritem = New Blaney.CircleRadarItem(arrGSV(i * 4), arrGSV(i * 4), 24, Val(arrGSV(i * 4 + 2)), Val(arrGSV(i * 4 + 1)), Brushes.White, Brushes.Blue) 'Add Blue Dots to represent satellites locating on radar.
                             _radar.AddItem(radaritem)
                             Chart1.Series(0).Points(AllDisp_Sat_Num).Color = Color.Blue

@@ -89,6 +89,7 @@ Public Class ReceiverTests
     <Theory>
     <InlineData("$PMTK705,GV_TEST_1.0,0007,GPS-SIM,1.0", "GV_TEST_1.0 0007")>
     <InlineData("@GVI\r\n0102030A00050607080B [GVI] Done\r\n", "1.2.3.10_5.6.7.8")>
+    <InlineData("@GVI\r\n0102030A00050607080B[GVI] Done\r\n", "1.2.3.10_5.6.7.8")>
     <InlineData("$PSTMVER,GNSSLIB_8.4.18.25_ARM", "8.4.18.25")>
     Public Sub J7_TheFirmwareReplyGoesIntoTheTitle_AndTheEPOEndDateIsShown(ByVal reply As String, ByVal firmware As String)
         Using h As New Harness(Harness.Scenario.Replace("$PMTK705,GV_TEST_1.0,0007,GPS-SIM,1.0", reply))
@@ -124,6 +125,11 @@ Public Class ReceiverTests
                            Assert.Equal(0, F.Date_Acc)
                            Assert.Equal("0.0°", F.lbLat.Text)
                            Assert.Equal("0.0°", F.lbLon.Text)
+                           ' 18:10 UTC is 23:40 the same day at UTC+5:30.
+                           F.tzi.Bias = -330
+                           F.PhraseGGA("$GPGGA,181000.000,,,,,0,00,,,M,,M,,*4F")
+                           Assert.Equal("23:40:00", F.lbTime.Text)
+                           Assert.Equal(0, F.Date_Acc)
                        End Sub)
         End Using
     End Sub
@@ -157,11 +163,11 @@ Public Class ReceiverTests
                            F.strActBDSat = "03,"
                            F.InitSNR()
                            F.PhraseGPGSV("$GPGSV,1,1,04,193,40,90,35,33,20,100,30,100,10,10,20,07,30,30,*00")
-                           F.PhraseGPGSV("$BDGSV,1,1,01,03,60,180,44*00")
+                           F.PhraseGPGSV("$BDGSV,1,1,02,03,60,180,44,20,30,90,38*00")
                            Dim bars = F.Chart1.Series(0).Points.Select(Function(p) p.AxisLabel & " " & p.Color.Name)
-                           Assert.Equal({"Q193 Blue", "S33 LightBlue", " LightGray", "B03 Red"}, bars)
+                           Assert.Equal({"Q193 Blue", "S33 LightBlue", " LightGray", "B03 Red", "B20 ffffc0c0"}, bars)
                            Assert.Equal(Color.Red.ToArgb(), RadarPixel(60, 180).ToArgb())
-                           Assert.Equal(4, F.AllDisp_Sat_Num)
+                           Assert.Equal(5, F.AllDisp_Sat_Num)
                        End Sub)
         End Using
     End Sub
