@@ -350,6 +350,7 @@ Public Class Form2
             End If
 
         Catch ex As Exception
+            If MyxmlTextWriter IsNot Nothing Then MyxmlTextWriter.Close()
             MsgBox(ex.ToString)
         End Try
 
@@ -743,11 +744,11 @@ Public Class Form2
 
         Dim status As String = ""
         Valid_str = ""
-        ' index_char 1 leaves Valid_str empty, 2 gives D and 6 gives E.
+        ' index_char 1 gives A, 2 gives D and 6 gives E.
         If index_char >= 1 Then
             status = "A"
             Select Case index_char
-                Case 2
+                Case 1, 2
                     If index_char = 2 Then
                         Valid_str = "D"
                     Else
@@ -766,8 +767,8 @@ Public Class Form2
 
 
         ' Speed is scaled by 1.942795467: 10 gives 19.428. The date takes the last two digits of a
-        ' four-digit year, so this relies on the UTC field. With yy at 0, Substring throws.
-        RMC_sen = "GPRMC," & sHour & sMinute & sSecond & ".000," & status & "," & Translate_Nmea_Deg_Min_Sec(fLatDeg) & "," & Lat_char & "," & Translate_Nmea_Deg_Min_Sec(fLonDeg) & "," & Lon_char & "," & Format((Val(strSpd) * 1.942795467), "#.##0") & "," & Format((Val(strTRK)), "###.#0") & "," & sDay & sMonth & yy.ToString.Substring(2, 2) & ",," & Valid_str
+        ' four-digit year. Without the UTC field, yy is 0 and the date stays empty.
+        RMC_sen = "GPRMC," & sHour & sMinute & sSecond & ".000," & status & "," & Translate_Nmea_Deg_Min_Sec(fLatDeg) & "," & Lat_char & "," & Translate_Nmea_Deg_Min_Sec(fLonDeg) & "," & Lon_char & "," & Format((Val(strSpd) * 1.942795467), "#.##0") & "," & Format((Val(strTRK)), "###.#0") & "," & sDay & sMonth & Mid(yy.ToString, 3, 2) & ",," & Valid_str
         RMC_sen = "$" + RMC_sen + "*" + CheckSum(RMC_sen) + vbCrLf
 #End Region
 

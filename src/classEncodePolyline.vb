@@ -17,7 +17,8 @@ Public Class ClassEncodePolyline
         If neg <> 0 Then x = maxval * 2 - 1 - x
 
         strencode = ""
-        While x > 0
+        ' Zero still takes one character.
+        Do
             ' Emit five bits per character, low bits first; adding 32 flags more chunks, 63 lands
             ' in printable text.
             Dim bin As Double = x Mod 32
@@ -25,7 +26,7 @@ Public Class ClassEncodePolyline
             If x > 0 Then bin = bin + 32
             bin = bin + 63
             strencode = strencode & Chr(bin)
-        End While
+        Loop While x > 0
         gEncode = strencode
     End Function
 

@@ -45,11 +45,29 @@ Public Class LocusTests
     <Fact>
     Public Sub J14_ParseWritesTheRecordsAsXmlAndNmea_AndErrorsForBadChecksums()
         Dim bin As String = CopyOfImage("parse")
+        ' A sector that logs latitude and longitude only (content 0x0C), with one record: 23.5 N 120.25 E.
+        Dim image(4095) As Byte
+        image(4) = &HC
+        image(14) = &HC
+        image(16) = &H7F
+        For i As Integer = 17 To 59
+            image(i) = &HFF
+        Next
+        BitConverter.GetBytes(23.5F).CopyTo(image, 64)
+        BitConverter.GetBytes(120.25F).CopyTo(image, 68)
+        For i As Integer = 64 To 71
+            image(72) = image(72) Xor image(i)
+        Next
+        Dim noUTC As String = CopyOfImage("noutc")
+        File.WriteAllBytes(noUTC, image)
         Using h As New Harness(Nothing)
-            Harness.Ui(Sub() F.OpenFileDialog1.FileName = bin)
-            Harness.Answer(F.btnLOXParse, fileDialog:=F.OpenFileDialog1)
-            Harness.WaitFor(Function() File.Exists(Path.ChangeExtension(bin, ".nma")), "the parse is written")
+            For Each parsed As String In {bin, noUTC}
+                Harness.Ui(Sub() F.OpenFileDialog1.FileName = parsed)
+                Harness.Answer(F.btnLOXParse, fileDialog:=F.OpenFileDialog1)
+                Harness.WaitFor(Function() File.Exists(Path.ChangeExtension(parsed, ".nma")), "the parse is written")
+            Next
         End Using
+        Assert.StartsWith("$GPRMC,.000,V,2330,N,12015,E,", File.ReadAllLines(Path.ChangeExtension(noUTC, ".nma"))(1))
         Dim xml As XElement = XElement.Load(Path.ChangeExtension(bin, ".xml"))
         Dim ns As XNamespace = "xsdbooks"
         Dim first As XElement = xml.Element(ns + "Count")
@@ -58,7 +76,7 @@ Public Class LocusTests
         Assert.Equal({"Data checksum error", "Data header checksum error"}, xml.Elements(ns + "Error").Select(Function(e) e.Attribute("Data").Value))
         Dim nma As String() = File.ReadAllLines(Path.ChangeExtension(bin, ".nma"))
         Assert.Equal("$GPGGA,080000.000,2307.12248,N,12016.44102,E,1,8,1.2,35.000,M,,M,,*4B", nma(0))
-        Assert.Equal("$GPRMC,080000.000,A,2307.12248,N,12016.44102,E,19.428,90.00,151226,,*3B", nma(1))
+        Assert.Equal("$GPRMC,080000.000,A,2307.12248,N,12016.44102,E,19.428,90.00,151226,,A*7A", nma(1))
         Assert.Equal("$GPGGA,080030.000,2307.17234,N,12016.50054,E,2,10,0.9,37.000,M,,M,,*73", nma(6))
     End Sub
 
@@ -84,6 +102,9 @@ Public Class LocusTests
             Assert.Equal(page, File.ReadAllText(opened).Trim())
             Dim points As String() = File.ReadAllLines(page).Where(Function(l) l.Contains("pts[")).Select(Function(l) l.Trim()).ToArray()
             Assert.Equal({"pts[0] = new GLatLng(23.118708, 120.274017);", "pts[1] = new GLatLng(23.119125, 120.274498);", "pts[2] = new GLatLng(23.119539, 120.275009);"}, points)
+            ' An unchanged coordinate still takes one character.
+            Dim track As New LatLon2 From {New Location2 With {.Lat = 38.5, .Lon = -120.2}, New Location2 With {.Lat = 38.5, .Lon = -120.95}, New Location2 With {.Lat = 40.7, .Lon = -120.95}}
+            Assert.Equal("_p~iF~ps|U?nnqC_ulL?", New ClassEncodePolyline().EncodeLatLong(track))
         End Using
     End Sub
 
