@@ -9,29 +9,29 @@ Partial Public Class Form1
         ' A sentence with missing fields makes an index lookup fail. Resume Next skips only that
         ' statement, so its label keeps its previous text.
         On Error Resume Next
-        Dim qff As Array = Split(strGGA, ",")
+        Dim arrGGA As Array = Split(strGGA, ",")
 
         On Error Resume Next
         ' The GSA handlers read this count to size their satellite loops, so each cycle's GGA must
         ' be parsed before its GSA sentences.
-        Act_Sat_Num = Val(qff(7)) 'Actual satellits in fix
+        Act_Sat_Num = Val(arrGGA(7)) 'Actual satellits in fix
 
         ' The GSA handlers show "3D DGPS" only when this value is 2.
-        PFI = Val(qff(6)) 'Phase Quality Fix Indicator 2= DGPS  5=RTK float 4=RTK fix
+        PFI = Val(arrGGA(6)) 'Phase Quality Fix Indicator 2= DGPS  5=RTK float 4=RTK fix
 
         ' Bias is in minutes. Adding a day before Mod keeps the time at 0 or above. For UTC 22:30 and
         ' bias -330: 1350 + 330 + 1440 = 3120, and 3120 Mod 1440 = 240, giving "04:00".
-        Dim intLocalMin As Integer = Val(Microsoft.VisualBasic.Left(qff(1), 2)) * 60 + Val(Mid(qff(1), 3, 2)) - tzi.bias
-        lbTime.Text = Format(((intLocalMin + 1440) Mod 1440) \ 60, "#00") + ":" + Format((intLocalMin + 1440) Mod 60, "00") + ":" + Mid(qff(1), 5, 2) 'Kirjutame aja
+        Dim intLocalMin As Integer = Val(Microsoft.VisualBasic.Left(arrGGA(1), 2)) * 60 + Val(Mid(arrGGA(1), 3, 2)) - tzi.Bias
+        lbTime.Text = Format(((intLocalMin + 1440) Mod 1440) \ 60, "#00") + ":" + Format((intLocalMin + 1440) Mod 60, "00") + ":" + Mid(arrGGA(1), 5, 2) 'Kirjutame aja
 
         ' For the same input, 1680 \ 1440 = 1, so the local time has crossed midnight.
         If intLocalMin \ 1440 > 0 Then Date_Acc = 1 Else Date_Acc = 0
         'Collection date accumulate count. UTC time not incresisng when GPS time overlap. So I add 1 to day, base on time.
 
-        If Val(qff(2)) > 0 Then
+        If Val(arrGGA(2)) > 0 Then
             ' Two-digit degrees plus minutes over 60. "6207.4074" gives 62 + 7.4074 / 60 =
             ' 62.123457. An empty field gives Val 0 and the else branch.
-            lbLat.Text = qff(3) + " " + Format(Val(Microsoft.VisualBasic.Left(qff(2), 2)) + Val(Mid(qff(2), 3)) / 60, "#0.000000") + "°"
+            lbLat.Text = arrGGA(3) + " " + Format(Val(Microsoft.VisualBasic.Left(arrGGA(2), 2)) + Val(Mid(arrGGA(2), 3)) / 60, "#0.000000") + "°"
             'Latitude, longitude: Dddnn,nnnn. dd - degrees, nn,nnnn - minutes.
             'Real Lat - 62.1234567 -> to minutes 62*60 = 3720  + fraction 0.1234567*60=7.407402
             'Real Lon - 6.1234567 -> 360 + 7.40
@@ -43,15 +43,15 @@ Partial Public Class Form1
 
         'After calculating N - 3720+7.40 = 3727.407402 minutes. Real degree 62.123.. and minute 27.407402!
 
-        If Val(qff(4)) > 0 Then
+        If Val(arrGGA(4)) > 0 Then
             ' Longitude has three degree digits. "00607.4074" gives 6 + 7.4074 / 60 = 6.123457.
-            lbLon.Text = qff(5) + " " + Format(Val(Microsoft.VisualBasic.Left(qff(4), 3)) + Val(Mid(qff(4), 4)) / 60, "##0.000000") + "°"
+            lbLon.Text = arrGGA(5) + " " + Format(Val(Microsoft.VisualBasic.Left(arrGGA(4), 3)) + Val(Mid(arrGGA(4), 4)) / 60, "##0.000000") + "°"
         Else
             lbLon.Text = Format(0, "0.0°")
 
         End If
 
-        lbAlt.Text = Format(Val(qff(9)) + Val(qff(11)), "##0.000").ToString + " m" 'Ellipsoid height= Altitude + Delta Altitude
+        lbAlt.Text = Format(Val(arrGGA(9)) + Val(arrGGA(11)), "##0.000").ToString + " m" 'Ellipsoid height= Altitude + Delta Altitude
 
     End Sub
 
@@ -61,9 +61,9 @@ Partial Public Class Form1
 
         On Error Resume Next
         strActSat = ""
-        Dim qff As Array = Split(strGSA, ",")
+        Dim arrGSA As Array = Split(strGSA, ",")
         ' Any mode other than 1, 2 or 3 leaves the fix label and flags unchanged.
-        Select Case Val(qff(2))
+        Select Case Val(arrGSA(2))
             Case 1
                 lbFixtype.ForeColor = Color.Red
                 lbFixtype.Text = "No Fix"
@@ -91,13 +91,13 @@ Partial Public Class Form1
             ' GLONASS, and every other ID that is not empty as GPS.
             For i As Single = 0 To Act_Sat_Num - 1
                 If i = 12 Then Exit For
-                If Val(qff(i + 3)) >= 65 And Val(qff(i + 3)) <= 96 Then
+                If Val(arrGSA(i + 3)) >= 65 And Val(arrGSA(i + 3)) <= 96 Then
                     intGLOCount = intGLOCount + 1
-                    strActGLOSat += qff(i + 3) + ","
+                    strActGLOSat += arrGSA(i + 3) + ","
 
-                ElseIf qff(i + 3) <> "" Then
+                ElseIf arrGSA(i + 3) <> "" Then
                     intGPSCount = intGPSCount + 1
-                    strActSat += qff(i + 3) + ","
+                    strActSat += arrGSA(i + 3) + ","
 
                 End If
 
@@ -107,9 +107,9 @@ Partial Public Class Form1
 
         ' Val stops at the first non-numeric character, so the checksum on the last field
         ' ("1.2*3C") still reads as 1.2.
-        lbPD.Text = Format(Val(qff(15)), "#0.0")
-        lbHD.Text = Format(Val(qff(16)), "#0.0")
-        lbVD.Text = Format(Val(qff(17)), "#0.0")
+        lbPD.Text = Format(Val(arrGSA(15)), "#0.0")
+        lbHD.Text = Format(Val(arrGSA(16)), "#0.0")
+        lbVD.Text = Format(Val(arrGSA(17)), "#0.0")
 
     End Sub
 
@@ -119,8 +119,8 @@ Partial Public Class Form1
         On Error Resume Next
         strActBDSat = ""
 
-        Dim qff As Array = Split(strGSA, ",")
-        Select Case Val(qff(2))
+        Dim arrGSA As Array = Split(strGSA, ",")
+        Select Case Val(arrGSA(2))
             Case 1
                 lbFixtype.ForeColor = Color.Red
                 lbFixtype.Text = "No Fix"
@@ -145,7 +145,7 @@ Partial Public Class Form1
         If Act_Sat_Num > 0 Then
             For i As Integer = 0 To Act_Sat_Num - 1
                 If i = 12 Then Exit Sub
-                strActBDSat += qff(i + 3) + ","
+                strActBDSat += arrGSA(i + 3) + ","
             Next
         End If
 
@@ -157,8 +157,8 @@ Partial Public Class Form1
         On Error Resume Next
         strActGLOSat = ""
 
-        Dim qff As Array = Split(strGSA, ",")
-        Select Case Val(qff(2))
+        Dim arrGSA As Array = Split(strGSA, ",")
+        Select Case Val(arrGSA(2))
             Case 1
                 lbFixtype.ForeColor = Color.Red
                 lbFixtype.Text = "No Fix"
@@ -184,12 +184,12 @@ Partial Public Class Form1
             For i As Integer = 0 To Act_Sat_Num - 1
                 ' At most 12 satellite fields exist, 3 to 14.
                 If i = 12 Then Exit For
-                strActGLOSat += qff(i + 3) + ","
+                strActGLOSat += arrGSA(i + 3) + ","
             Next
         End If
-        lbPD.Text = Format(Val(qff(15)), "#0.0")
-        lbHD.Text = Format(Val(qff(16)), "#0.0")
-        lbVD.Text = Format(Val(qff(17)), "#0.0")
+        lbPD.Text = Format(Val(arrGSA(15)), "#0.0")
+        lbHD.Text = Format(Val(arrGSA(16)), "#0.0")
+        lbVD.Text = Format(Val(arrGSA(17)), "#0.0")
 
     End Sub
     Public Sub PhraseGNGSA(ByVal strGSA)
@@ -197,10 +197,10 @@ Partial Public Class Form1
         'Phrase for GNSS GSA strings
         On Error Resume Next
 
-        Dim qff As Array = Split(strGSA, ",")
+        Dim arrGSA As Array = Split(strGSA, ",")
         Dim i As Integer
 
-        Select Case Val(qff(2))
+        Select Case Val(arrGSA(2))
             Case 1
                 lbFixtype.ForeColor = Color.Red
                 lbFixtype.Text = "No Fix"
@@ -225,21 +225,21 @@ Partial Public Class Form1
         If Act_Sat_Num > 0 Then
             ' i is still 0 here, so the first satellite ID decides the constellation for the whole
             ' sentence.
-            If qff(i + 3) <> "" Then
-                If Val(qff(i + 3)) >= 65 And Val(qff(i + 3)) <= 96 Then
+            If arrGSA(i + 3) <> "" Then
+                If Val(arrGSA(i + 3)) >= 65 And Val(arrGSA(i + 3)) <= 96 Then
 
                     strActGLOSat = ""
                     For i = 0 To Act_Sat_Num - 1
                         ' At most 12 satellite fields exist, 3 to 14, and i + 3 stays below the
                         ' last index.
-                        If (i) < 12 And (i) < qff.Length - 4 Then strActGLOSat += qff(i + 3) + ","
+                        If (i) < 12 And (i) < arrGSA.Length - 4 Then strActGLOSat += arrGSA(i + 3) + ","
                     Next
 
                 Else
 
                     strActSat = ""
                     For i = 0 To Act_Sat_Num - 1
-                        If (i) < 12 And (i) < qff.Length - 4 Then strActSat += qff(i + 3) + ","
+                        If (i) < 12 And (i) < arrGSA.Length - 4 Then strActSat += arrGSA(i + 3) + ","
                     Next
 
 
@@ -248,9 +248,9 @@ Partial Public Class Form1
         End If
 
 
-        lbPD.Text = Format(Val(qff(15)), "#0.0")
-        lbHD.Text = Format(Val(qff(16)), "#0.0")
-        lbVD.Text = Format(Val(qff(17)), "#0.0")
+        lbPD.Text = Format(Val(arrGSA(15)), "#0.0")
+        lbHD.Text = Format(Val(arrGSA(16)), "#0.0")
+        lbVD.Text = Format(Val(arrGSA(17)), "#0.0")
 
     End Sub
 

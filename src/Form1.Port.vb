@@ -90,8 +90,8 @@ Partial Public Class Form1
             If strLine = "" Then Continue For
             RichTextBox1.AppendText(strLine + vbLf)
             If blLogNEMA Then LogNMEA(strLine, strFilePath)
-            Dim qff() As String = Split(Split(strLine, "*")(0), ",")
-            Select Case qff(0)
+            Dim arrFields() As String = Split(Split(strLine, "*")(0), ",")
+            Select Case arrFields(0)
                 Case "$GPGGA", "$GNGGA"
                     PhraseGGA(strLine)
                 Case "$GPGSA"
@@ -111,23 +111,23 @@ Partial Public Class Form1
                     End If
                     PhraseGPGSV(strLine)
                 Case "$PMTK869"
-                    If qff(1) = "2" Then
-                        lbJ1.Enabled = (qff(2) = "1")
-                        lbJ2.Enabled = (Val(qff(3)) >= 1)
-                        lbJ3.Enabled = (Val(qff(3)) >= 2)
-                        lbJ4.Enabled = (Val(qff(3)) >= 3)
+                    If arrFields(1) = "2" Then
+                        lbJ1.Enabled = (arrFields(2) = "1")
+                        lbJ2.Enabled = (Val(arrFields(3)) >= 1)
+                        lbJ3.Enabled = (Val(arrFields(3)) >= 2)
+                        lbJ4.Enabled = (Val(arrFields(3)) >= 3)
                     End If
                 Case "$PMTKLOG"
-                    lbSerial.Text = qff(1)
-                    lbType.Text = IIf(qff(2) = "0", "Overlap", "FullStop")
-                    Dim intMode As Integer = Val(qff(3))
+                    lbSerial.Text = arrFields(1)
+                    lbType.Text = IIf(arrFields(2) = "0", "Overlap", "FullStop")
+                    Dim intMode As Integer = Val(arrFields(3))
                     cbAL.Checked = CBool(intMode And 1)
                     cbFix.Checked = CBool(intMode And 2)
                     cbNormal.Checked = CBool(intMode And 4)
                     cbInterval.Checked = CBool(intMode And 8)
                     cbDistance.Checked = CBool(intMode And 16)
                     cbSpeed.Checked = CBool(intMode And 32)
-                    Dim intContent As Integer = Val(qff(4))
+                    Dim intContent As Integer = Val(arrFields(4))
                     cbUTC.Checked = CBool(intContent And Form2.LOCUS_CONTENT_UTC)
                     cbValid.Checked = CBool(intContent And Form2.LOCUS_CONTENT_VALID)
                     cbLAT.Checked = CBool(intContent And Form2.LOCUS_CONTENT_LAT)
@@ -137,14 +137,14 @@ Partial Public Class Form1
                     cbTRK.Checked = CBool(intContent And Form2.LOCUS_CONTENT_TRK)
                     cbHDOP.Checked = CBool((intContent >> 8) And Form2.LOCUS_CONTENT_HDOP)
                     cbNSAT.Checked = CBool((intContent >> 8) And Form2.LOCUS_CONTENT_NSAT)
-                    lbInterval.Text = qff(5) + " s"
-                    lbStatus.Text = IIf(qff(8) = "0", "Logging", "Stopped")
-                    lbNumber.Text = qff(9)
-                    btnLOXStatus.Text = IIf(qff(8) = "0", "Stop Log", "Start Log")
+                    lbInterval.Text = arrFields(5) + " s"
+                    lbStatus.Text = IIf(arrFields(8) = "0", "Logging", "Stopped")
+                    lbNumber.Text = arrFields(9)
+                    btnLOXStatus.Text = IIf(arrFields(8) = "0", "Stop Log", "Start Log")
                     btnLOXStatus.Enabled = True
                 Case "$PMTK001"
                     ' The logger's erase, start and stop are done: ask for its new status.
-                    If qff(1) = "184" Or qff(1) = "185" Then btnLOXQuery_Click(Me, EventArgs.Empty)
+                    If arrFields(1) = "184" Or arrFields(1) = "185" Then btnLOXQuery_Click(Me, EventArgs.Empty)
             End Select
         Next
     End Sub

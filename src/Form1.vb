@@ -1783,7 +1783,7 @@ Partial Public Class Form1
 
     Public info As String
     Dim m_date As String
-    Dim PFI As Integer ' pointer for serial port buffer index
+    Dim PFI As Integer ' position fix indicator of the last GGA (2 = DGPS)
 
     Dim CompanyInfo As String
 

@@ -65,12 +65,12 @@ Public Class Form2
                 If InStr(Form1.strdata, "PMTKLOX,0") Then
                     indexpos = InStr(Form1.strdata, "PMTKLOX,0")
                     If InStr(indexpos, Form1.strdata, "*") Then
-                        Dim sCRLF As Integer = InStr(indexpos, Form1.strdata, "*")
+                        Dim posAsterisk As Integer = InStr(indexpos, Form1.strdata, "*")
                         Dim splitLOXTotal(2) As String
                         ' InStr is 1-based and Substring 0-based, so the slice starts after the
                         ' 'P' and the packet total lands in field 2. The slice ends at the '*',
                         ' which Val ignores.
-                        splitLOXTotal = Split(Form1.strdata.Substring(indexpos, sCRLF - indexpos), ",")
+                        splitLOXTotal = Split(Form1.strdata.Substring(indexpos, posAsterisk - indexpos), ",")
                         Total_Packet = Val(splitLOXTotal(2))
                     End If
                     ' Data sentences are only accepted after the PMTKLOX,0 header has been seen.
@@ -83,24 +83,24 @@ Public Class Form2
                         LOXindex = 2
                         indexpos = InStr(Form1.strdata, "PMTKLOX,1")
                         If InStr(indexpos, Form1.strdata, "*") Then
-                            Dim sCRLF As Integer = InStr(indexpos, Form1.strdata, "*")
+                            Dim posAsterisk As Integer = InStr(indexpos, Form1.strdata, "*")
                             Dim splitLOX(25) As String
                             ' Fields are "MTKLOX", "1", the sequence number, then hex data words.
                             ' The -1 leaves the '*' out. For "PMTKLOX,1,3,AABBCCDD,EEFF0011*" this
                             ' appends "AABBCCDDEEFF0011", eight bytes.
-                            splitLOX = Split(Form1.strdata.Substring(indexpos, sCRLF - indexpos - 1), ",")
+                            splitLOX = Split(Form1.strdata.Substring(indexpos, posAsterisk - indexpos - 1), ",")
 
-                            Dim strdebug As String = ""
-                            ''for debug data.
+                            Dim strHexData As String = ""
+                            ' The hex data words of this sentence, without the '*'.
                             For a As Integer = 3 To splitLOX.Length - 1
-                                strdebug = strdebug + splitLOX(a).ToString
+                                strHexData = strHexData + splitLOX(a).ToString
                             Next
-                            strLOX_Data = strLOX_Data + strdebug
+                            strLOX_Data = strLOX_Data + strHexData
 
                             ' Mid is 1-based, so this drops everything through this sentence's
                             ' '*', including the PMTKLOX,0 line and older text. Each tick consumes
                             ' at most one data sentence.
-                            Form1.strdata = Mid(Form1.strdata, sCRLF + 1)
+                            Form1.strdata = Mid(Form1.strdata, posAsterisk + 1)
 
 
                             If splitLOX(2) <> "FFFFFFFF" Then
@@ -132,7 +132,7 @@ Public Class Form2
                         Form1.Timer2.Enabled = True
 
                         '--------------Write data to File--------------
-                        Dim sb As Long = 0
+                        Dim hexIndex As Long = 0
                         Dim numsector As Integer
 
                         ' Rounds the byte count up to whole 4096-byte sectors: 10000 hex
@@ -152,8 +152,8 @@ Public Class Form2
 
                         For a As Long = 0 To (strLOX_Data.Length / 2) - 1
                             ' Each pair of hex characters becomes one byte, e.g. "3A" gives 58.
-                            mDataImage(a) = Val("&H" + (strLOX_Data.Substring(sb, 2)))
-                            sb = sb + 2
+                            mDataImage(a) = Val("&H" + (strLOX_Data.Substring(hexIndex, 2)))
+                            hexIndex = hexIndex + 2
                         Next
 
                         strLOX_Data = ""
@@ -315,21 +315,21 @@ Public Class Form2
 
     Public Sub Locus_Parser_Start(ByVal InputDataFileName As String)
 
-        Dim _sIndex As String = ""
+        Dim _sBaseName As String = ""
         Try
             If InputDataFileName <> Nothing Then
                 ' Everything before the first ".bin" becomes the base name: LOCUS_DataLogger.bin
                 ' gives LOCUS_DataLogger.xml and LOCUS_DataLogger.nma. Without ".bin", InStr gives
                 ' 0 and Substring throws into the Catch below.
-                _sIndex = InputDataFileName.Substring(0, InStr(InputDataFileName, ".bin") - 1)
+                _sBaseName = InputDataFileName.Substring(0, InStr(InputDataFileName, ".bin") - 1)
 
-                If _sIndex.Length < 0 Then
+                If _sBaseName.Length < 0 Then
                     MsgBox("The type of files is worng !")
                     Exit Sub
                 End If
                 _sInputDATAName = InputDataFileName
-                _sOutputLogName = _sIndex + ".xml"
-                _sOutputNMEAName = _sIndex + ".nma"
+                _sOutputLogName = _sBaseName + ".xml"
+                _sOutputNMEAName = _sBaseName + ".nma"
 
                 ' The writer must exist before LOCUS_Parser runs, since it writes the Error and
                 ' Count elements and closes the writer. The root element is left open here.
@@ -508,14 +508,14 @@ Public Class Form2
 
     Public Sub Locus_Capture_Data(ByVal BaseDataAddr As Integer)
         Dim tmp_Time As DateTime
-        Dim tmp_UDTtime As DateTime = CDate("#1/1/1970#")
+        Dim tmp_Epoch As DateTime = CDate("#1/1/1970#")
 
-        Dim f As Integer = 0
+        Dim dd As Integer = 0
 
         Dim yy As Integer = 0
-        Dim dd As Integer = 0
         Dim hh As Integer = 0
-        Dim n As Integer = 0
+        Dim mi As Integer = 0
+        Dim mo As Integer = 0
         Dim ss As Integer = 0
         Dim index As Integer = 0
         Dim sMonth As String = ""
@@ -536,10 +536,10 @@ Public Class Form2
         Dim tmp_FixType As Byte
         Dim strTime As String = ""
         Dim Valid_str As String
-        Dim index_char As Integer = 0
+        Dim fix_quality As Integer = 0
 
 
-        Dim Data_Sen As String
+        Dim GGA_sen As String
 
         Dim RMC_sen As String
 
@@ -551,32 +551,32 @@ Public Class Form2
         ' j moves past each field present, in uCalaulateSize's order. UTC is seconds since
         ' 1970-01-01, so 86400 gives 1970-01-02 00:00:00.
         If (u4Content(0) And LOCUS_CONTENT_UTC) Then
-            tmp_Time = tmp_UDTtime.AddSeconds(BitConverter.ToInt32(_DataImage, j))
+            tmp_Time = tmp_Epoch.AddSeconds(BitConverter.ToInt32(_DataImage, j))
             yy = Year(tmp_Time)
-            n = Month(tmp_Time)
-            If n < 10 Then
-                sMonth = 0 & n
+            mo = Month(tmp_Time)
+            If mo < 10 Then
+                sMonth = 0 & mo
             Else
-                sMonth = n
+                sMonth = mo
             End If
-            f = Microsoft.VisualBasic.Day(tmp_Time)
-            If f < 10 Then
-                sDay = 0 & f
-            Else
-                sDay = f
-            End If
-            dd = Hour(tmp_Time)
+            dd = Microsoft.VisualBasic.Day(tmp_Time)
             If dd < 10 Then
-                sHour = 0 & dd
+                sDay = 0 & dd
             Else
-                sHour = dd
+                sDay = dd
+            End If
+            hh = Hour(tmp_Time)
+            If hh < 10 Then
+                sHour = 0 & hh
+            Else
+                sHour = hh
             End If
 
-            hh = Minute(tmp_Time)
-            If hh < 10 Then
-                sMinute = 0 & hh
+            mi = Minute(tmp_Time)
+            If mi < 10 Then
+                sMinute = 0 & mi
             Else
-                sMinute = hh
+                sMinute = mi
             End If
 
             ss = Second(tmp_Time)
@@ -597,16 +597,16 @@ Public Class Form2
             ''(4)      : N: Data not valid
             If (tmp_FixType And 4) = 4 Then
                 strVal = "3D-fix"
-                index_char = 2
+                fix_quality = 2
             ElseIf (tmp_FixType And 2) = 2 Then
                 strVal = "3D-fix"
-                index_char = 1
+                fix_quality = 1
             ElseIf (tmp_FixType And 64) = 64 Then
                 strVal = "Estimated"
-                index_char = 6
+                fix_quality = 6
             ElseIf (tmp_FixType) = 0 Then
                 strVal = "No-fix"
-                index_char = 0
+                fix_quality = 0
             End If
             j = j + 1
         End If
@@ -716,7 +716,7 @@ Public Class Form2
         MyxmlTextWriter.WriteEndElement()
 
 #Region "Create Nmea format"
-        Data_Sen = ""
+        GGA_sen = ""
         Lat_char = ""
         Lon_char = ""
         ' Zero or absent coordinates take S and W, since only values above zero give N and E.
@@ -735,27 +735,27 @@ Public Class Form2
         ' Built for every record, whatever fields are present. strNSAT, strHDOP and strHGT are
         ' form fields and keep the previous record's text when absent. HDOP is scaled by 0.1: 12
         ' gives 1.2.
-        Data_Sen = "GPGGA," & sHour & sMinute & sSecond & ".000," & Translate_Nmea_Deg_Min_Sec(fLatDeg) & "," & Lat_char & "," & Translate_Nmea_Deg_Min_Sec(fLonDeg) & "," & Lon_char & "," & index_char.ToString & "," & strNSAT & "," & Format((Val(strHDOP) * 0.1), "#0.#") & "," & Format((Val(strHGT) * 1), "###.##0") & ",M,,M,,"
+        GGA_sen = "GPGGA," & sHour & sMinute & sSecond & ".000," & Translate_Nmea_Deg_Min_Sec(fLatDeg) & "," & Lat_char & "," & Translate_Nmea_Deg_Min_Sec(fLonDeg) & "," & Lon_char & "," & fix_quality.ToString & "," & strNSAT & "," & Format((Val(strHDOP) * 0.1), "#0.#") & "," & Format((Val(strHGT) * 1), "###.##0") & ",M,,M,,"
         ' The checksum covers only the text between '$' and '*', so it is taken before they are
         ' added.
-        Data_Sen = "$" + Data_Sen + "*" + CheckSum(Data_Sen) + vbCrLf
+        GGA_sen = "$" + GGA_sen + "*" + CheckSum(GGA_sen) + vbCrLf
 
         RMC_sen = ""
 
         Dim status As String = ""
         Valid_str = ""
-        ' index_char 1 gives A, 2 gives D and 6 gives E.
-        If index_char >= 1 Then
+        ' fix_quality 1 gives A, 2 gives D and 6 gives E.
+        If fix_quality >= 1 Then
             status = "A"
-            Select Case index_char
+            Select Case fix_quality
                 Case 1, 2
-                    If index_char = 2 Then
+                    If fix_quality = 2 Then
                         Valid_str = "D"
                     Else
                         Valid_str = "A"
                     End If
                 Case 6
-                    If index_char = 6 Then
+                    If fix_quality = 6 Then
                         Valid_str = "E"
                     Else
                         Valid_str = "N"
@@ -772,7 +772,7 @@ Public Class Form2
         RMC_sen = "$" + RMC_sen + "*" + CheckSum(RMC_sen) + vbCrLf
 #End Region
 
-        Form1.LogNMEA(Data_Sen + RMC_sen, _sOutputNMEAName)
+        Form1.LogNMEA(GGA_sen + RMC_sen, _sOutputNMEAName)
 
     End Sub
 
@@ -780,7 +780,7 @@ Public Class Form2
     ''# Translate Nmea Deg Min format (>5)
     ''# Trun Deg from ooo.xxxxxx to ooomm.xxxx
 
-    Public Function Translate_Nmea_Deg_Min_Sec(ByVal debug As Double)
+    Public Function Translate_Nmea_Deg_Min_Sec(ByVal decimalDegrees As Double)
         ''#==================================
         Dim tmp As Double
         Dim degree As Int32
@@ -788,12 +788,12 @@ Public Class Form2
 
         ' Converts decimal degrees to NMEA ddmm.mmmm without a sign, which the N/S/E/W letter
         ' carries: 25.5 gives 25 * 100 + 0.5 * 60 = 2530.
-        If debug < 0.0 Then
-            debug = 0.0 - debug
+        If decimalDegrees < 0.0 Then
+            decimalDegrees = 0.0 - decimalDegrees
         End If
 
-        degree = Int(debug)
-        minutes = debug - degree
+        degree = Int(decimalDegrees)
+        minutes = decimalDegrees - degree
         If minutes < 0.0 Then
             minutes = -minutes
         End If

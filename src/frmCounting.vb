@@ -1,6 +1,6 @@
 Public Class frmCounting
 
-    Private Sub Download_Load(ByVal sender As Object, _
+    Private Sub frmCounting_Load(ByVal sender As Object, _
                            ByVal e As System.EventArgs) _
                            Handles MyBase.Load
 
