@@ -113,7 +113,7 @@ Partial Public Class Form1
                     ' Fields 1 and 2 of the PMTK705 reply, joined by a space, form the version.
                     ' The same 1-based offset as above makes field 0 the tag.
                     Fw_ver = sTemp2(1) + " " + sTemp2(2)
-                    Me.Text = "GPS Viewer " + info.ToString + " - FW: " + Fw_ver
+                    Me.Text = "GPS Viewer " + info + " - FW: " + Fw_ver
                     ' Only the PMTK705 branch hands over to NMATimer. The @GVI and $PSTMVER
                     ' branches stop polling without starting it.
                     GetACKTimer.Enabled = False
@@ -172,7 +172,7 @@ Partial Public Class Form1
                     ' dot to drop.
                     strVers = strVers.Remove(strVers.Length - 1, 1)
                     strHexStr = strHexStr.Remove(strHexStr.Length - 1, 1)
-                    Me.Text = "GPS Viewer " + info.ToString + " - FW: " + strVers + "_" + strHexStr
+                    Me.Text = "GPS Viewer " + info + " - FW: " + strVers + "_" + strHexStr
 
                     GetACKTimer.Enabled = False
 
@@ -180,7 +180,6 @@ Partial Public Class Form1
             End If
             '--------------------------------NMTK Firmware Version
             If InStr(strdata, "$PSTMVER") > 0 Then
-                Dim ArrVer1(20) As String
                 Dim VersFound As Integer
                 Dim VersFound2 As Integer
                 Dim strVers As String = ""
@@ -195,7 +194,7 @@ Partial Public Class Form1
                     If InStr(VersFound2, strdata, "_") > 0 Then
                         VersFound = InStr(VersFound2, strdata, "_")
                         strVers = strdata.Substring(VersFound2 - 1, VersFound - VersFound2)
-                        Me.Text = "GPS Viewer " + info.ToString + " - FW: " + strVers
+                        Me.Text = "GPS Viewer " + info + " - FW: " + strVers
                         GetACKTimer.Enabled = False
 
                     End If
@@ -264,16 +263,13 @@ Partial Public Class Form1
 
         Dim ds As New DataSet
         Dim dt As New DataTable
-        Dim dv As New DataView
 
 
         If OpenFileDialog2.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
 
             'Encode
             Dim InputPts As New LatLon2
-            Dim sandboxedPath As String = ""
             Dim strEncoded As String = ""
-            Dim strPointsMark As String = ""
             Dim strlat As String = ""
             Dim strlon As String = ""
             Dim html As String = ""
@@ -283,7 +279,6 @@ Partial Public Class Form1
             ' below.
             ds.ReadXml(OpenFileDialog2.FileName)
             dt = ds.Tables(0)
-            dv = New DataView(dt)
             Dim strFileG As String = ""
 
             'Header
@@ -439,7 +434,6 @@ Partial Public Class Form1
             ' overwritten on each run, relative to the current directory.
             My.Computer.FileSystem.CreateDirectory(My.Computer.FileSystem.CurrentDirectory + "\Web")
             My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.CurrentDirectory + "\Web\DataLogger.html", strFileG, False)
-            Dim p1 As New Process
             ' Process.Start on an .html path opens it in the program associated with that file
             ' type.
             Try
@@ -448,7 +442,6 @@ Partial Public Class Form1
                 ' Mono's shell execute finds xdg-open but does not run it, so the page goes to it here.
                 Process.Start("xdg-open", """" + IO.Path.Combine(My.Computer.FileSystem.CurrentDirectory, "Web", "DataLogger.html") + """")
             End Try
-            p1.Close()
 
         End If
 

@@ -51,7 +51,7 @@ Partial Public Class Form1
 
         End If
 
-        lbAlt.Text = Format(Val(arrGGA(9)) + Val(arrGGA(11)), "##0.000").ToString + " m" 'Ellipsoid height= Altitude + Delta Altitude
+        lbAlt.Text = Format(Val(arrGGA(9)) + Val(arrGGA(11)), "##0.000") + " m" 'Ellipsoid height= Altitude + Delta Altitude
 
     End Sub
 

@@ -93,7 +93,7 @@ Public Class Form2
                             Dim strHexData As String = ""
                             ' The hex data words of this sentence, without the '*'.
                             For a As Integer = 3 To splitLOX.Length - 1
-                                strHexData = strHexData + splitLOX(a).ToString
+                                strHexData = strHexData + splitLOX(a)
                             Next
                             strLOX_Data = strLOX_Data + strHexData
 
@@ -374,8 +374,7 @@ Public Class Form2
             WordArray(i) = BitConverter.ToInt16(Content, 0)
         Next
         ComputedChecksum = Me.u2Locus_Gen_Checksum(WordArray, 7)
-        Dim dum As Int16 = BitConverter.ToInt16(StoredChecksum, 0)
-        If ComputedChecksum = dum Then
+        If ComputedChecksum = BitConverter.ToInt16(StoredChecksum, 0) Then
             ' Bytes 0-1 are kept as the serial and bytes 4-7 as the content flags that set record
             ' size and layout.
             Array.Copy(_DataImage, SectorBaseAddr, u2Serial, 0, 2)
@@ -508,7 +507,7 @@ Public Class Form2
 
     Public Sub Locus_Capture_Data(ByVal BaseDataAddr As Integer)
         Dim tmp_Time As DateTime
-        Dim tmp_Epoch As DateTime = CDate("#1/1/1970#")
+        Dim tmp_Epoch As DateTime = #1/1/1970#
 
         Dim dd As Integer = 0
 
