@@ -1,10 +1,10 @@
 Imports _GPS_Viewer
 
-''' <summary>Jobs J9 to J12: the PMTK commands that the buttons send, and what the replies show.</summary>
+''' <summary>The PMTK commands that the buttons send, and what the replies show.</summary>
 Public Class CommandTests
 
     <Fact>
-    Public Sub J9_PowerSavingCommandsReachTheReceiverAndAreShown()
+    Public Sub PowerSavingCommandsReachTheReceiverAndAreShown()
         Using h As New Harness()
             h.Connect()
             Harness.Click(F.btnStandby)
@@ -27,7 +27,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub J10_RestartsReachTheReceiver_AndOnceTheFixIsLostTheBarsAndRadarAreCleared()
+    Public Sub RestartsReachTheReceiver_AndOnceTheFixIsLostTheBarsAndRadarAreCleared()
         Using h As New Harness()
             h.Connect()
             Harness.WaitFor(Function() F.Chart1.Series(0).Points.Count > 0, "the bars are drawn")
@@ -59,7 +59,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub J11_AICAndEASYCommands_AndTheEASYQueryLightsItsLabels()
+    Public Sub AICAndEASYCommands_AndTheEASYQueryLightsItsLabels()
         Using h As New Harness()
             h.Connect()
             Harness.Ui(Sub() F.RadioButton5.Checked = True)
@@ -79,7 +79,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub J12_LOCUSStatusStartStopAndErase()
+    Public Sub LOCUSStatusStartStopAndErase()
         Using h As New Harness()
             h.Connect()
             Harness.Click(F.btnLOXQuery)

@@ -2,7 +2,7 @@ Imports _GPS_Viewer
 Imports System.Reflection
 Imports System.Xml.Linq
 
-''' <summary>Jobs J13 to J15: downloading, parsing and mapping the LOCUS logger's flash.</summary>
+''' <summary>Downloading, parsing and mapping the LOCUS logger's flash.</summary>
 Public Class LocusTests
 
     ''' <summary>A copy of the stand-in's LOCUS image in the test folder, under this name.</summary>
@@ -16,7 +16,7 @@ Public Class LocusTests
     End Function
 
     <Fact>
-    Public Sub J13_DownloadWritesTheImageAndItsParse_ThenThePortGoesBackToItsRate()
+    Public Sub DownloadWritesTheImageAndItsParse_ThenThePortGoesBackToItsRate()
         Dim bin As String = Path.Combine(Harness.Folder, "download.bin")
         For Each ext As String In {".bin", ".xml", ".nma"}
             File.Delete(Path.ChangeExtension(bin, ext))
@@ -43,7 +43,7 @@ Public Class LocusTests
     End Sub
 
     <Fact>
-    Public Sub J14_ParseWritesTheRecordsAsXmlAndNmea_AndErrorsForBadChecksums()
+    Public Sub ParseWritesTheRecordsAsXmlAndNmea_AndErrorsForBadChecksums()
         Dim bin As String = CopyOfImage("parse")
         ' A sector that logs latitude and longitude only (content 0x0C), with one record: 23.5 N 120.25 E.
         Dim image(4095) As Byte
@@ -81,7 +81,7 @@ Public Class LocusTests
     End Sub
 
     <Fact>
-    Public Sub J15_ShowLogWritesAPointPerRecord_AndHandsThePageToTheBrowser()
+    Public Sub ShowLogWritesAPointPerRecord_AndHandsThePageToTheBrowser()
         Dim bin As String = CopyOfImage("show")
         Dim opened As String = Path.Combine(Harness.Folder, "opened.txt")
         File.Delete(opened)

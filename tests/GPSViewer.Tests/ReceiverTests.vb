@@ -1,10 +1,10 @@
 Imports _GPS_Viewer
 
-''' <summary>Jobs J2 to J8: connecting to the receiver and showing what it sends.</summary>
+''' <summary>Connecting to the receiver and showing what it sends.</summary>
 Public Class ReceiverTests
 
     <Fact>
-    Public Sub J2_ConnectOpensThePortAndTextFlows_DisconnectClosesIt()
+    Public Sub ConnectOpensThePortAndTextFlows_DisconnectClosesIt()
         Using h As New Harness()
             h.Connect()
             Assert.True(Harness.Ui(Function() F.SerialPort1.IsOpen))
@@ -15,7 +15,7 @@ Public Class ReceiverTests
     End Sub
 
     <Fact>
-    Public Sub J2_APortThatCannotBeOpenedGivesAMessage_AndTheProgramGoesOn()
+    Public Sub APortThatCannotBeOpenedGivesAMessage_AndTheProgramGoesOn()
         Using h As New Harness()
             Harness.Ui(Sub() F.CbBComPort.Text = Path.Combine(Harness.Folder, "no-such-port"))
             Harness.Answer(F.btnConnect, DialogResult.OK)
@@ -25,7 +25,7 @@ Public Class ReceiverTests
     End Sub
 
     <Fact>
-    Public Sub J3_LogNMEAWritesEachSentenceUntilStopped()
+    Public Sub LogNMEAWritesEachSentenceUntilStopped()
         Dim logPath As String = Path.Combine(Harness.Folder, "nmea.txt")
         File.Delete(logPath)
         Using h As New Harness()
@@ -44,7 +44,7 @@ Public Class ReceiverTests
     End Sub
 
     <Fact>
-    Public Sub J4_J5_GGAAndGSAShowPositionLocalTimeFixAndDOP()
+    Public Sub GGAAndGSAShowPositionLocalTimeFixAndDOP()
         Using h As New Harness()
             Harness.Ui(Sub() F.tzi.Bias = -480)
             h.Connect()
@@ -64,7 +64,7 @@ Public Class ReceiverTests
     End Sub
 
     <Fact>
-    Public Sub J6_GSVShowsABarPerSatelliteAndTheUsedOnesOnTheRadar()
+    Public Sub GSVShowsABarPerSatelliteAndTheUsedOnesOnTheRadar()
         Using h As New Harness()
             h.Connect()
             Harness.WaitFor(Function() F.Chart1.Series(0).Points.Count = 5, "a bar for each satellite with an SNR")
@@ -91,7 +91,7 @@ Public Class ReceiverTests
     <InlineData("@GVI\r\n0102030A00050607080B [GVI] Done\r\n", "1.2.3.10_5.6.7.8")>
     <InlineData("@GVI\r\n0102030A00050607080B[GVI] Done\r\n", "1.2.3.10_5.6.7.8")>
     <InlineData("$PSTMVER,GNSSLIB_8.4.18.25_ARM", "8.4.18.25")>
-    Public Sub J7_TheFirmwareReplyGoesIntoTheTitle_AndTheEPOEndDateIsShown(ByVal reply As String, ByVal firmware As String)
+    Public Sub TheFirmwareReplyGoesIntoTheTitle_AndTheEPOEndDateIsShown(ByVal reply As String, ByVal firmware As String)
         Using h As New Harness(Harness.Scenario.Replace("$PMTK705,GV_TEST_1.0,0007,GPS-SIM,1.0", reply))
             h.Connect()
             Dim title As String = "GPS Viewer " & GetType(Form1).Assembly.GetName().Version.ToString() & " - FW: " & firmware
@@ -104,7 +104,7 @@ Public Class ReceiverTests
     End Sub
 
     <Fact>
-    Public Sub J8_TheEPOFileFollowsTheChosenPeriod()
+    Public Sub TheEPOFileFollowsTheChosenPeriod()
         Using h As New Harness(Nothing)
             Harness.Ui(Sub() F.RadioButton2.Checked = True)
             Assert.EndsWith("MTK14.EPO", Harness.Ui(Function() F.strFTPPath))

@@ -1,7 +1,7 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub J1_Form1LoadsWithItsPagesAndTitle_AndForm2AndFrmCountingLoad()
+    Public Sub Form1LoadsWithItsPagesAndTitle_AndForm2AndFrmCountingLoad()
         Using h As New Harness()
             Dim pages As String() = Harness.Ui(Function() Harness.Form1.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray())
             Assert.Equal({"GPS Status", "NMEA", "EPO", "Power Saving", "Restart", "AIC / EASY", "LOCUS"}, pages)
