@@ -7,7 +7,7 @@ Partial Public Class Form1
     ''' Only the seven listed rates set Binary_Mode. Any other value leaves the previous command in
     ''' place.
     ''' </summary>
-    private Sub changeBinaryMode(ByVal Baudrate As Object)
+    Private Sub changeBinaryMode(ByVal Baudrate As Object)
 
         Select Case Baudrate
             Case 4800
